@@ -1,0 +1,59 @@
+Partial Class FamilyTree
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblPic As System.Windows.Forms.Label
+    Friend WithEvents txtNickName As System.Windows.Forms.TextBox
+    Friend WithEvents lblNickName As System.Windows.Forms.Label
+    Friend WithEvents txtFirstNameX As System.Windows.Forms.TextBox
+    Friend WithEvents txtLastNameX As System.Windows.Forms.TextBox
+    Friend WithEvents lblKana As System.Windows.Forms.Label
+    Friend WithEvents txtFirstName As System.Windows.Forms.TextBox
+    Friend WithEvents lblName As System.Windows.Forms.Label
+    Friend WithEvents txtLastName As System.Windows.Forms.TextBox
+    Friend WithEvents lblID As System.Windows.Forms.Label
+    Friend WithEvents txtID As System.Windows.Forms.TextBox
+    Friend WithEvents mnuHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMyURL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuVersion As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlPR As System.Windows.Forms.Panel
+    Friend WithEvents picPR As System.Windows.Forms.PictureBox
+    Friend WithEvents lblPR As System.Windows.Forms.Label
+    Friend WithEvents mnuTool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSetting As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmbFamilyPenDashStyle As System.Windows.Forms.ComboBox
+    Friend WithEvents lblFamilyPenDashStyle As System.Windows.Forms.Label
+    Friend WithEvents nudFamilyPenBold As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lblFamilyPenBold As System.Windows.Forms.Label
+    Friend WithEvents lblFamilyPenColor As System.Windows.Forms.Label
+    Friend WithEvents btnFamilyPenColor As System.Windows.Forms.Button
+    Friend WithEvents lblRelationForeColor As System.Windows.Forms.Label
+    Friend WithEvents btnRelationForeColor As System.Windows.Forms.Button
+    Friend WithEvents cmbRelationLineKind As System.Windows.Forms.ComboBox
+    Friend WithEvents lblRelationLineKind As System.Windows.Forms.Label
+    Friend WithEvents lblRelationBackColor As System.Windows.Forms.Label
+    Friend WithEvents btnRelationBackColor As System.Windows.Forms.Button
+    Friend WithEvents cmbRelationPenDashStyle As System.Windows.Forms.ComboBox
+    Friend WithEvents lblRelationPenDashStyle As System.Windows.Forms.Label
+    Friend WithEvents nudRelationPenBold As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lblRelationPenBold As System.Windows.Forms.Label
+    Friend WithEvents lblRelationPenColor As System.Windows.Forms.Label
+    Friend WithEvents btnRelationPenColor As System.Windows.Forms.Button
+    Friend WithEvents btnNewFamily As System.Windows.Forms.Button
+    Friend WithEvents lblFamilyID As System.Windows.Forms.Label
+    Friend WithEvents txtFamilyID As System.Windows.Forms.TextBox
+    Friend WithEvents lblFamilyName As System.Windows.Forms.Label
+    Friend WithEvents txtFamilyName As System.Windows.Forms.TextBox
+    Friend WithEvents lblFamilyMemo As System.Windows.Forms.Label
+    Friend WithEvents txtFamilyMemo As System.Windows.Forms.TextBox
+    Friend WithEvents lblFamilyIDs As System.Windows.Forms.Label
+    Friend WithEvents txtFamilyIDs As System.Windows.Forms.TextBox
+    Friend WithEvents lblRelationName As System.Windows.Forms.Label
+    Friend WithEvents txtRelationName As System.Windows.Forms.TextBox
+    Friend WithEvents btnNewRelation As System.Windows.Forms.Button
+    Friend WithEvents lblRelationID As System.Windows.Forms.Label
+    Friend WithEvents txtRelationID As System.Windows.Forms.TextBox
+    Friend WithEvents lblRelationIDs As System.Windows.Forms.Label
+    Friend WithEvents txtRelationIDs As System.Windows.Forms.TextBox
+
+End Class

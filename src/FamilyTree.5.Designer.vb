@@ -1,0 +1,52 @@
+Partial Class FamilyTree
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuDispGrid As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuZOrderTop As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmnuZOrderBack As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlApp As System.Windows.Forms.Panel
+    Friend WithEvents optRelationApp2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optRelationApp1 As System.Windows.Forms.RadioButton
+    Friend WithEvents optRelationApp3 As System.Windows.Forms.RadioButton
+    Friend WithEvents btnRelationApp As System.Windows.Forms.Button
+    Friend WithEvents txtRelationApp As System.Windows.Forms.TextBox
+    Friend WithEvents optRelationApp0 As System.Windows.Forms.RadioButton
+    Friend WithEvents lblRelationApp As System.Windows.Forms.Label
+    Friend WithEvents mnuEditPersonID As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEditFamilyID As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEditRelationID As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnEvent As System.Windows.Forms.Button
+    Friend WithEvents lblEvent As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuExportDistribution As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuChronologicalTable As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents toolChronologicalTable As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPersonHTML As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDispObject As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDispPersonObject As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDispFamilyObject As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDispRelationObject As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents picMain As System.Windows.Forms.PictureBox
+    Friend WithEvents mnuPaidURL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblRelationFont As System.Windows.Forms.Label
+    Friend WithEvents btnRelationFont As System.Windows.Forms.Button
+    Friend WithEvents lblFamilyFont As System.Windows.Forms.Label
+    Friend WithEvents btnFamilyFont As System.Windows.Forms.Button
+    Friend WithEvents cmnuSelectFamilyPersonSep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmnuSelectFamilyPerson As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents picChangeFrame As System.Windows.Forms.PictureBox
+    Friend WithEvents mnuAddSpaceBottom As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAddSpaceRight As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuAddSpaceBottom As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuAddSpaceRight As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuSelectAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPublicUpdate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPublicOpen As System.Windows.Forms.ToolStripMenuItem
+End Class

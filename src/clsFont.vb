@@ -1,0 +1,10 @@
+''' <summary>
+''' Font settings held as plain fields; no font object is created here.
+''' </summary>
+Public Class clsFont
+    Public Size As Single
+    Public Name As String
+    Public Bold As Boolean
+    Public Italic As Boolean
+    Public Underline As Boolean
+End Class

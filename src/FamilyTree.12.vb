@@ -344,7 +344,7 @@ Partial Public Class FamilyTree
         If objPerson.EventInfo Is Nothing = False Then
             iWork = 0
             sWork &= Word.Text(23) & "：" & vbCrLf
-            For Each objEventInfo In objPerson.EventInfo()
+            For Each objEventInfo In objPerson.EventInfo
 
                 'カウンタを進める
                 iWork += 1

@@ -1,14 +1,9 @@
 Partial Public Class FamilyTree
     Inherits System.Windows.Forms.Form
 
-    Private xPerson() As clsPerson,
-            objPerson() As ctrlPerson
-    Private xFamily() As clsFamily,
-            objFamily() As Label,
-            objFamilyPic() As PictureBox
-    Private xRelation() As clsRelation,
-            objRelation() As Label,
-            objRelationPic() As PictureBox
+    Private xPerson() As clsPerson
+    Private xFamily() As clsFamily
+    Private xRelation() As clsRelation
 
     '線の情報を格納する構造体の宣言
     Private Structure tpPoints

@@ -109,7 +109,7 @@ Partial Public Class FamilyTree
 #Region "メンバー"
     Public FreeEdition As Boolean
     Private License As Boolean
-    Private Word As clsVocabulary
+    Private Word As New clsVocabulary
 
     Private NowOpenFile As String
     Private nFrameX As Integer                  '作図領域Ｘ
@@ -119,7 +119,7 @@ Partial Public Class FamilyTree
     ''' Single holds the drawing ratio, so values scaled by it are fractional and must be rounded or
     ''' truncated before use as Integer pixel positions.
     ''' </summary>
-    Private fDrawPer As Single                 '作図倍率
+    Private fDrawPer As Single = 1             '作図倍率
 
     Private xNowPerson As clsPerson             '個人選択
     Private objPerson() As ctrlPerson           '個人データ描画オブジェクト

@@ -25,6 +25,11 @@ Friend Module basConst
   Public CONST_PERSONFORMAT_00 As String = "00_main.personformat"
   Public CONST_PERSONFORMAT_99 As String = "99_chronological.personformat"
   Public CONST_FRAME_IMAGE_DIR As String = "frame"
+  '表示サイズ(cmbDispSizeの順、frameファイルSize0～Size3)
+  Public CONST_DISP_SIZE0 As Integer = 0
+  Public CONST_DISP_SIZE1 As Integer = 1
+  Public CONST_DISP_SIZE2 As Integer = 2
+  Public CONST_DISP_SIZE3 As Integer = 3
 
   Public CONST_MY_URL As String = "http://torronix0001.web.fc2.com/"
   ''' <summary>

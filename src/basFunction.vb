@@ -90,8 +90,9 @@ Module basFunction
         If sFilePath = "" Then
         Else
             Dim sEllement() As String
-            sEllement = Split(sFilePath, "\")
-            ' Returns the whole input when it has no backslash, and "" when it ends in one.
+            sEllement = Split(Replace(sFilePath, "/", "\"), "\")
+            ' "/" counts as "\". Returns the whole input when it has neither, and "" when it ends in
+            ' one.
             sFileName = sEllement(sEllement.Length - 1)
         End If
 
@@ -109,9 +110,9 @@ Module basFunction
         If sFilePath = "" Then
         Else
             Dim sEllement() As String
-            sEllement = Split(sFilePath, "\")
+            sEllement = Split(Replace(sFilePath, "/", "\"), "\")
             ' Strips only the last segment, so the trailing backslash is kept: "C:\a\b.ftr" gives
-            ' "C:\a\". A path with no backslash gives "".
+            ' "C:\a\". A path with neither "\" nor "/" gives "".
             sDirPath = Mid(sFilePath, 1, Len(sFilePath) - Len(sEllement(sEllement.Length - 1)))
         End If
 

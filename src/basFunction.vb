@@ -23,8 +23,9 @@ Module basFunction
         Else
             'イメージファイルあり
             Try
-                ' The image keeps the file locked until it is disposed.
-                ChangeEffectiveImage = Image.FromFile(sImagePath)
+                ' Read through a stream, so that a "\" path also opens under Mono; the file is not
+                ' kept locked.
+                ChangeEffectiveImage = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(sImagePath)))
             Catch ex As Exception
                 ' Any load failure, including a file that is not a valid image, shows the caller's
                 ' path and returns Nothing.

@@ -193,6 +193,11 @@ Partial Public Class FamilyTree
             Item.DrawToBitmap(bmp, New Rectangle(0, 0, Item.Width, Item.Height))
             g.DrawImage(bmp, X, Y, Item.Width, Item.Height)
         End Using
+        '枠線(DrawToBitmap が枠を描かない環境のため)
+        Dim Border = Item.GetType().GetProperty("BorderStyle")
+        If Not Border Is Nothing AndAlso CInt(Border.GetValue(Item, Nothing)) <> 0 Then
+            g.DrawRectangle(Pens.Black, X, Y, Item.Width - 1, Item.Height - 1)
+        End If
         For i As Integer = Item.Controls.Count - 1 To 0 Step -1
             If Item.Controls(i).Visible Then DrawControlImage(g, Item.Controls(i), X + Item.Controls(i).Left, Y + Item.Controls(i).Top)
         Next

@@ -12,8 +12,21 @@ Public Module TreeHelper
         Application.DoEvents()
         f.txtLastName.Text = "山田"
         f.txtFirstName.Text = first
-        Dim p = Field(Of clsPerson)(f, "xNowPerson")
-        p.X = x : p.Y = y
+        Dim card = Field(Of ctrlPerson())(f, "objPerson")(Field(Of clsPerson)(f, "xNowPerson").ID)
+        Drag(card.picMove, x - card.MyPerson.X, y - card.MyPerson.Y)
+    End Sub
+
+    ''' <summary>Sends a mouse event to a control, as the mouse would.</summary>
+    Public Sub Mouse(c As Control, kind As String, x As Integer, y As Integer, Optional button As MouseButtons = MouseButtons.Left)
+        c.GetType().GetMethod("On" & kind, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New MouseEventArgs(button, 1, x, y, 0)})
+    End Sub
+
+    ''' <summary>Presses the left button on a control, moves it by (dx, dy) and lets go.</summary>
+    Public Sub Drag(c As Control, dx As Integer, dy As Integer)
+        Mouse(c, "MouseDown", 5, 5)
+        Mouse(c, "MouseMove", 5 + dx, 5 + dy)
+        Mouse(c, "MouseUp", 5 + dx, 5 + dy)
+        Application.DoEvents()
     End Sub
 
     ''' <summary>
@@ -35,6 +48,8 @@ Public Module TreeHelper
         f.txtRelationName.Text = "本家"
         f.txtRelationIDs.Text = "0"
         f.txtArrowIDs1.Text = "0"
+        Dim label = Field(Of Label())(f, "objRelation")(0)
+        Drag(label, 460 - (label.Left - f.picMain.Left), 60 - (label.Top - f.picMain.Top))
         Application.DoEvents()
         Return f
     End Function

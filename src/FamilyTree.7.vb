@@ -333,7 +333,7 @@ Partial Public Class FamilyTree
     End Sub
 
     Private Sub mnuExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuExit.Click
-        End
+        Me.Close()
     End Sub
 
     Private Sub mnuOpenFamilyTree_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOpenFamilyTree.Click

@@ -333,6 +333,7 @@ Partial Public Class FamilyTree
         ' reaching the end return False, so a new check must exit early on a difference and never
         ' fall through.
         ret = True
+        CheckChangeFile = True
 
         ' For a tree that has never been saved, any existing person, family or relation array
         ' counts as a change, whatever the snapshot holds.

@@ -22,4 +22,33 @@ Public Class FileTests
         Assert.Equal("0", Field(Of clsRelation())(f, "xRelation")(0).ArrowIDs1)
         Assert.Equal("tree.kkz", f.tabMain.TabPages(0).Text)
     End Sub
+    <Fact>
+    Public Sub NewTreeAsksToSaveChangesAndSaveOverwritesTheOpenFile()
+        Dim f = BuildTree()
+        Answer(Sub() f.toolNewFamilyTree.PerformClick(), Expect("家系図が変更されています", "Cancel"))
+        Assert.Equal(4, Field(Of clsPerson())(f, "xPerson").Length)
+
+        Dim kkz = Path.Combine(TempDir(), "save.kkz")
+        Answer(Sub() f.toolNewFamilyTree.PerformClick(), Expect("家系図が変更されています", "Yes"), FileName(kkz), Press("OK"))
+        Assert.True(File.Exists(kkz))
+        Assert.Null(Field(Of clsPerson())(f, "xPerson"))
+
+        Answer(Sub() f.toolOpenFamilyTree.PerformClick(), FileName(kkz))
+        Drag(Field(Of ctrlPerson())(f, "objPerson")(2).lblName, 0, 0)
+        f.txtFirstName.Text = "改名"
+        Answer(Sub() f.toolSaveFamilyTree.PerformClick())
+        Assert.Contains("改名", File.ReadAllText(kkz))
+    End Sub
+
+    <Fact>
+    Public Sub ExitAsksToSaveChangesThenClosesAndCleansUp()
+        Dim f = BuildTree()
+        Dim backup = Path.Combine(Application.StartupPath, "__bak")
+        Directory.CreateDirectory(backup)
+        Answer(Sub() f.mnuExit.PerformClick(), Expect("家系図が変更されています", "Cancel"))
+        Assert.False(f.IsDisposed)
+        Answer(Sub() f.mnuExit.PerformClick(), Expect("家系図が変更されています", "No"))
+        Assert.True(f.IsDisposed)
+        Assert.False(Directory.Exists(backup))
+    End Sub
 End Class

@@ -48,8 +48,9 @@ Public Class clsFile
         ReadFile = False
         Try
             If FilePath = "" Then MsgBox("ファイル名を指定してください", MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical, "ファイルエラー") : Exit Function
-            ' A missing file returns False without a message.
-            If System.IO.File.Exists(FilePath) = False Then Exit Function
+            ' A missing file returns False without a message. The full path lets Mono find a
+            ' relative "\" path too.
+            If System.IO.File.Exists(System.IO.Path.GetFullPath(FilePath)) = False Then Exit Function
 
             Dim Reader As New System.IO.StreamReader(FilePath)          'ファイルの読み込み
             ReadText = Reader.ReadToEnd()

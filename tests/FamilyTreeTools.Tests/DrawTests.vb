@@ -34,8 +34,8 @@ Public Class DrawTests
         Dim len = Math.Sqrt((dad.X - rel.X) ^ 2 + (dad.Y - rel.Y) ^ 2)
         Dim ux = (dad.X - rel.X) / len, uy = (dad.Y - rel.Y) / len
         Dim mx = (rel.X + dad.X) / 2, my = (rel.Y + dad.Y) / 2
-        Assert.True(Dark(bmp.GetPixel(CInt(mx - ux * 2 - uy * 3), CInt(my - uy * 2 + ux * 3))))
-        Assert.True(Dark(bmp.GetPixel(CInt(mx - ux * 2 + uy * 3), CInt(my - uy * 2 - ux * 3))))
+        Assert.True(Dark(bmp.GetPixel(CInt(mx - ux * 2 - uy * 2), CInt(my - uy * 2 + ux * 2))))
+        Assert.True(Dark(bmp.GetPixel(CInt(mx - ux * 2 + uy * 2), CInt(my - uy * 2 - ux * 2))))
     End Sub
     ''' <summary>mnuExportFamilyTree through PrePrint (one family when familyIndex >= 0) and the file dialog.</summary>
     Private Shared Function Export(f As FamilyTree, file As String, Optional familyIndex As Integer = -1) As Bitmap

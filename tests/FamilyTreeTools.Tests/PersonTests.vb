@@ -1,0 +1,52 @@
+Imports FamilyTreeTools
+
+<Collection("App")>
+Public Class PersonTests
+    <Fact>
+    Public Sub PersonIsMadeFromEachStartEditedAndDeletedWithItsLinks()
+        Dim f = BuildTree()
+        f.mnuNewPerson.PerformClick()
+        f.btnNewPerson.PerformClick()
+        f.cmnuNewPerson.PerformClick()
+        Dim persons = Field(Of clsPerson())(f, "xPerson")
+        Assert.Equal(7, persons.Length)
+
+        Drag(Field(Of ctrlPerson())(f, "objPerson")(4).lblName, 0, 0)
+        f.txtLastNameX.Text = "やまだ"
+        f.txtNickName.Text = "ヤマ"
+        f.cmbBlood.SelectedIndex = 1
+        f.cmbSex.SelectedIndex = 2
+        f.txtZipCode.Text = "100-0001"
+        f.txtAddress.Text = "東京都千代田区"
+        f.txtTelNumber.Text = "03-0000-0000"
+        f.txtMemo.Text = "メモ"
+        Answer(Sub() f.btnBirthDayWareki.PerformClick(),
+               Sub(fm)
+                   Dim w = CType(fm, InputWareki)
+                   w.cmbWareki.Text = "昭和"
+                   w.txtDate.Text = "50年04月01日"
+                   w.OK_Button.PerformClick()
+               End Sub)
+        f.chkDeath.Checked = True
+        f.txtDeathDay.Text = "2020/01/02"
+        f.cmbDispSize.SelectedIndex = 1
+        Application.DoEvents()
+        Dim p = Field(Of clsPerson())(f, "xPerson")(4)
+        Assert.Equal({"やまだ", "ヤマ", "100-0001", "東京都千代田区", "03-0000-0000", "メモ"}, {p.LastNameX, p.NickName, p.ZipCode, p.Address, p.TelNumber, CStr(p.Memo)})
+        Assert.Equal(#4/1/1975#, p.BirthDay)
+        Assert.True(p.Death, "death")
+        Assert.Equal(1, p.DispSize)
+        Assert.True(Field(Of ctrlPerson())(f, "objPerson")(4).Height < 120, "height " & Field(Of ctrlPerson())(f, "objPerson")(4).Height)
+
+        'deleting the father takes him out of the family, the relation, the spouse and the children
+        Drag(Field(Of ctrlPerson())(f, "objPerson")(0).lblName, 0, 0)
+        Answer(Sub() f.mnuDelPerson.PerformClick(), Expect("削除しますか", "Yes"))
+        persons = Field(Of clsPerson())(f, "xPerson")
+        Assert.Equal(6, persons.Length)
+        Assert.Equal("花子", persons(0).FirstName)
+        Assert.Equal(-1, persons(0).SpouseID)
+        Assert.Equal({-1, -1}, {persons(1).DadID, persons(2).DadID})
+        Assert.Equal({0, 0}, {persons(1).MamID, persons(2).MamID})
+        Assert.Equal("0,1,2", Field(Of clsFamily())(f, "xFamily")(0).FamilyIDs)
+    End Sub
+End Class

@@ -351,6 +351,7 @@ Partial Public Class FamilyTree
     End Sub
 
     Private Sub evtPerson_KeyDownDeleteEvent(ByVal sender As Object) Handles evtPerson.KeyDownDeleteEvent
+        DeleteObject()
     End Sub
 
     Private Sub evtPerson_MovePersonEvent(ByVal sender As Object) Handles evtPerson.MovePersonEvent

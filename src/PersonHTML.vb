@@ -60,7 +60,7 @@ Public Class PersonHTML
         SelectAllProc()
 
         Dim objDirectoryInfo As DirectoryInfo = New DirectoryInfo(CONST_PERSONFORMAT_DIR)
-        cmbOutFormat.Items.AddRange(objDirectoryInfo.GetFiles())
+        cmbOutFormat.Items.AddRange(objDirectoryInfo.GetFiles().Select(Function(x) x.Name).ToArray())
         If cmbOutFormat.Items.Count > 0 Then
             ' Setting the index raises SelectedIndexChanged, which shows the first template's
             ' description.
@@ -71,7 +71,7 @@ Public Class PersonHTML
     Private Sub cmbOutFormat_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbOutFormat.SelectedIndexChanged
         Dim FileNum As Integer = FreeFile()
         Try
-            ' The combo holds FileInfo objects, so the path is rebuilt from the folder and the
+            ' The combo holds the file names, so the path is rebuilt from the folder and the
             ' item's text.
             FileOpen(FileNum, CONST_PERSONFORMAT_DIR + "\" + cmbOutFormat.SelectedItem.ToString, OpenMode.Input)
             ' Only the first line is read; an empty or unreadable file leaves the previous

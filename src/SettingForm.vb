@@ -113,8 +113,9 @@ Public Class SettingForm
 
         txtPicPath.Text = MySetting.Person_DefPicPath
         If Dir(txtPicPath.Text) <> "" Then
-            ' Image.FromFile keeps the file open for as long as the image is held.
-            Me.picFace.Image = System.Drawing.Image.FromFile(txtPicPath.Text)
+            ' Read through a stream, so that a "\" path also opens under Mono; a file that is not an
+            ' image throws as FromFile did.
+            Me.picFace.Image = System.Drawing.Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(txtPicPath.Text)))
         Else
             Me.picFace.Image = Nothing
         End If
@@ -126,9 +127,9 @@ Public Class SettingForm
         cmbParson_Frame.Items.Clear()
         strFileName = System.IO.Directory.GetFiles(CONST_FRAME_IMAGE_DIR, "*.frame")
         For Each file In strFileName
-            ' GetFiles returns full paths. Stripping the directory leaves bare names such as
+            ' GetFiles returns paths. Taking the file name leaves bare names such as
             ' "a.frame", which is the form Parson_Frame holds.
-            file = Replace(file, CONST_FRAME_IMAGE_DIR & "\", "")
+            file = GetFileNameFromFilePath(file)
             Me.cmbParson_Frame.Items.Add(file)
         Next
         ' This method runs again after most edits. When the person tab is showing, reselecting the
@@ -156,7 +157,7 @@ Public Class SettingForm
 
         Dim di As New System.IO.DirectoryInfo(CONST_PERSONFORMAT_DIR)
         Me.cmbCT_PersonFormat.Items.Clear()
-        Me.cmbCT_PersonFormat.Items.AddRange(di.GetFiles)
+        Me.cmbCT_PersonFormat.Items.AddRange(di.GetFiles.Select(Function(x) x.Name).ToArray())
         If cmbCT_PersonFormat.Items.Count > 0 Then
             cmbCT_PersonFormat.Text = MySetting.CT_PersonFormat
         End If
@@ -563,7 +564,7 @@ Public Class SettingForm
             'ファイル選択ダイアログを表示する
             If fileDlg.ShowDialog() = DialogResult.OK Then
                 ' The path is stored before SetSettingOnControl loads the image. If the file is
-                ' not an image, FromFile throws, the outer Catch shows the message, and the path
+                ' not an image, FromStream throws, the outer Catch shows the message, and the path
                 ' stays stored.
                 MySetting.Person_DefPicPath = fileDlg.FileName
                 SetSettingOnControl()

@@ -815,7 +815,7 @@ Public Class ChronologicalTable
         Print(nFile, sHtml)
         FileClose(nFile)
 
-        System.Diagnostics.Process.Start(CONST_PERSON_LIST_HTML)
+        OpenWithShell(CONST_PERSON_LIST_HTML)
 
     End Sub
 #End Region

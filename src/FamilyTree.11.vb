@@ -391,14 +391,14 @@ Partial Public Class FamilyTree
                     End If
                 Case 2
                     'URL
-                    Process.Start("""" & xRelation(sender.Tag).AppPath & """")
+                    OpenWithShell("""" & xRelation(sender.Tag).AppPath & """")
                 Case 3
                     'ファイル関連づけ
                     If xRelation(sender.Tag).AppPath <> "" Then
                         If Dir(xRelation(sender.Tag).AppPath, vbNormal) <> "" Then
                             ' Starting a document path opens it with the program associated with
                             ' its file type.
-                            Process.Start("""" & xRelation(sender.Tag).AppPath & """")
+                            OpenWithShell("""" & xRelation(sender.Tag).AppPath & """")
                         Else
                             MsgBox("ファイルが見つかりません。" & vbCrLf & "リンクファイルを確認してください。", MsgBoxStyle.Exclamation, "ダブルクリックアクション")
                         End If

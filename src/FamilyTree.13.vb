@@ -117,7 +117,7 @@ Partial Public Class FamilyTree
         GoogleMapSearchURL = "http://local.google.co.jp/maps?f=q&hl=ja&q=" & EncodeFix & _
         "&ie=UTF8&z=16&om=1&iwloc=addr"
 
-        Process.Start(GoogleMapSearchURL)
+        OpenWithShell(GoogleMapSearchURL)
 
     End Sub
 #End Region
@@ -469,7 +469,7 @@ Partial Public Class FamilyTree
         Dim bRtn As Boolean
 
         ' Process.Start on a URL opens it in the default browser.
-        Process.Start(CONST_HELP_URL)
+        OpenWithShell(CONST_HELP_URL)
 
         If Me.webPR.Visible = True Then
             '広告取得

@@ -276,7 +276,7 @@ Partial Public Class FamilyTree
 
     Private Sub picPR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picPR.Click
         ' Opening a URL through Process.Start hands it to the default browser.
-        System.Diagnostics.Process.Start(CONST_MY_URL)
+        OpenWithShell(CONST_MY_URL)
     End Sub
 
     Private Sub btnBirthDayWareki_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBirthDayWareki.Click

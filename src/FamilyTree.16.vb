@@ -790,7 +790,7 @@ Partial Public Class FamilyTree
         Print(fileNo, sHtmlString)
         FileClose(fileNo)
 
-        System.Diagnostics.Process.Start(CONST_PERSON_LIST_HTML)
+        OpenWithShell(CONST_PERSON_LIST_HTML)
     End Sub
 
     Private Sub MultiSelectAll()

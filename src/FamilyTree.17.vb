@@ -45,7 +45,7 @@ Partial Public Class FamilyTree
     '*　戻り値：なし
     '*************************************************
     Private Sub mnuUuryouURL_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPaidURL.Click
-        System.Diagnostics.Process.Start(CONST_PAID_URL)        'HPの遷移
+        OpenWithShell(CONST_PAID_URL)        'HPの遷移
     End Sub
     '*************************************************
     '*　機能　：関係性テキストフォントを変更する。
@@ -706,7 +706,7 @@ Partial Public Class FamilyTree
         ' sPublicNo is appended as is. With no number assigned, the query ends with an empty
         ' zu_no.
         strURL = CONST_PUBLIC_URL & "zu/index?zu_no=" & sPublicNo
-        System.Diagnostics.Process.Start(strURL)        'HPの遷移
+        OpenWithShell(strURL)        'HPの遷移
     End Sub
 
     Private Sub mnuPublicWeb_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPublicWeb.Click
@@ -718,7 +718,7 @@ Partial Public Class FamilyTree
     End Sub
 
     Private Sub PublicWeb()
-        System.Diagnostics.Process.Start(CONST_PUBLIC_URL)        'HPの遷移
+        OpenWithShell(CONST_PUBLIC_URL)        'HPの遷移
     End Sub
 
 End Class

@@ -964,7 +964,7 @@ Partial Public Class FamilyTree
     End Sub
 
     Private Sub mnuMyURL_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuMyURL.Click
-        Process.Start(CONST_MY_URL)
+        OpenWithShell(CONST_MY_URL)
     End Sub
 
     Private Sub btnOpenFileDialog_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOpenFileDialog.Click

@@ -156,7 +156,7 @@ Public Class InputWareki
     End Sub
 
     Private Sub linkWareki_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles linkWareki.LinkClicked
-        Process.Start("http://familytree.example/program/familytreetools/help/wareki.html")
+        OpenWithShell("http://familytree.example/program/familytreetools/help/wareki.html")
     End Sub
 
 End Class

@@ -85,6 +85,6 @@ Public Class License
     '***********************************************************
     Private Sub lnklblLicense_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnklblLicense.LinkClicked
         lnklblLicense.LinkVisited = True
-        System.Diagnostics.Process.Start("http://tools.example/program/familytreetools/prelic.html")
+        OpenWithShell("http://tools.example/program/familytreetools/prelic.html")
     End Sub
 End Class

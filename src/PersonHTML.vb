@@ -60,7 +60,7 @@ Public Class PersonHTML
         SelectAllProc()
 
         Dim objDirectoryInfo As DirectoryInfo = New DirectoryInfo(CONST_PERSONFORMAT_DIR)
-        cmbOutFormat.Items.AddRange(objDirectoryInfo.GetFiles().Select(Function(x) x.Name).ToArray())
+        cmbOutFormat.Items.AddRange(objDirectoryInfo.GetFiles().Select(Function(x) x.Name).OrderBy(Function(x) x).ToArray())
         If cmbOutFormat.Items.Count > 0 Then
             ' Setting the index raises SelectedIndexChanged, which shows the first template's
             ' description.

@@ -66,7 +66,7 @@ Public Class Version
 
         ' Process.Start hands the address to the shell, so it opens in the user's default browser.
         ' Any exception it raises is not caught here.
-        Process.Start(basConst.CONST_MY_URL)
+        OpenWithShell(basConst.CONST_MY_URL)
 
     End Sub
 

@@ -120,4 +120,17 @@ Module basFunction
         Return sDirPath
     End Function
 
+    ''' <summary>
+    ''' URL やファイルを既定のプログラム(ブラウザ)で開きます。
+    ''' </summary>
+    ''' <param name="sTarget">開く URL またはファイルパス(" で括られていても可)</param>
+    ''' <remarks>Mono のシェル実行は URL や文書を xdg-open へ渡さないため、Unix では xdg-open を名前で呼びます。</remarks>
+    Public Sub OpenWithShell(ByVal sTarget As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start("xdg-open", """" & sTarget.Trim(""""c) & """")
+        Else
+            Process.Start(sTarget)
+        End If
+    End Sub
+
 End Module

@@ -131,4 +131,20 @@ Public Module AppHost
         Directory.CreateDirectory(d)
         Return d
     End Function
+    ''' <summary>
+    ''' Points the browser stand-in (stubs/path/xdg-open) at a fresh log; the returned function waits
+    ''' for the given number of opened addresses and returns them.
+    ''' </summary>
+    Public Function Browser() As Func(Of Integer, String())
+        Dim log = Path.Combine(TempDir(), "browser.log")
+        Environment.SetEnvironmentVariable("BROWSER_STANDIN_LOG", log)
+        Return Function(count)
+                   Dim until = Now.AddSeconds(20)
+                   Do Until (File.Exists(log) AndAlso File.ReadAllLines(log).Length >= count) OrElse Now > until
+                       Application.DoEvents()
+                       Threading.Thread.Sleep(100)
+                   Loop
+                   Return If(File.Exists(log), File.ReadAllLines(log), New String() {})
+               End Function
+    End Function
 End Module

@@ -2,7 +2,7 @@ Imports FamilyTreeTools
 
 <Collection("App")>
 Public Class EventTests
-    Private Shared Function AddEvent(name As String, day As Date) As Action(Of Form)
+    Friend Shared Function AddEvent(name As String, day As Date) As Action(Of Form)
         Return Sub(fm)
                    Dim d = CType(fm, EventEdit)
                    d.txtName.Text = name

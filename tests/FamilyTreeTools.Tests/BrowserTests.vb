@@ -1,0 +1,64 @@
+Imports FamilyTreeTools
+
+<Collection("App")>
+Public Class BrowserTests
+    <Fact>
+    Public Sub PersonListHtmlHoldsTheChosenPersonsAndGoesToTheBrowser()
+        Dim f = BuildTree()
+        Drag(Field(Of ctrlPerson())(f, "objPerson")(0).lblName, 0, 0)
+        Answer(Sub() f.btnEvent.PerformClick(),
+               Sub(fm)
+                   EventTests.AddEvent("結婚", #5/5/2000#)(fm)
+                   CType(fm, EventEdit).OK_Button.PerformClick()
+               End Sub)
+        Dim opened = Browser()
+        Answer(Sub() f.mnuPersonHTML.PerformClick(),
+               Sub(fm)
+                   Dim d = CType(fm, PersonHTML)
+                   Assert.Equal({"00_main.personformat", "99_chronological.personformat"}, d.cmbOutFormat.Items.Cast(Of String)())
+                   Assert.StartsWith("説明：個人一覧", d.lblOutFormatExp.Text)
+                   d.clstPersonID.SetItemChecked(3, False)
+                   d.OK_Button.PerformClick()
+               End Sub)
+        Assert.Equal({"outputPersonList.html"}, opened(1))
+        Dim html = Net.WebUtility.HtmlDecode(File.ReadAllText("outputPersonList.html"))
+        Assert.Contains("山田 太郎", html)
+        Assert.Contains("2000/05/05", html)
+        Assert.Contains("結婚", html)
+        Assert.Contains("0歳", html)
+        Assert.DoesNotContain("次郎", html)
+    End Sub
+
+    <Fact>
+    Public Sub ChronologicalTableChartsAllOrOnePersonAndOutputsTheList()
+        Dim f = BuildTree()
+        Dim opened = Browser()
+        Answer(Sub() f.mnuChronologicalTable.PerformClick(),
+               Sub(fm)
+                   Dim t = CType(fm, ChronologicalTable)
+                   Dim names = Function() t.spliterSub.Panel1.Controls.OfType(Of Label)().Where(Function(l) TypeOf l.Tag Is Integer AndAlso l.Text <> "").Select(Function(l) l.Text).ToList()
+                   Assert.Equal({"山田 太郎", "山田 花子", "山田 一郎", "山田 次郎"}, names())
+                   t.lstView.SelectedIndex = 3
+                   Assert.Equal({"山田 花子"}, names())
+                   t.toolPersonHTML.PerformClick()
+                   t.toolExit.PerformClick()
+               End Sub)
+        Assert.Equal({"outputPersonList.html"}, opened(1))
+        Dim html = Net.WebUtility.HtmlDecode(File.ReadAllText("outputPersonList.html"))
+        Assert.Contains("山田 花子", html)
+        Assert.DoesNotContain("太郎", html)
+    End Sub
+
+    <Fact>
+    Public Sub WebLinksGoToTheBrowser()
+        Dim f = BuildTree()
+        Drag(Field(Of ctrlPerson())(f, "objPerson")(0).lblName, 0, 0)
+        f.txtAddress.Text = "東京都 千代田区"
+        Dim opened = Browser()
+        f.btnMap.PerformClick()
+        f.mnuHelpOnline.PerformClick()
+        Dim urls = opened(2)
+        Assert.Contains("q=%E6%9D%B1%E4%BA%AC%E9%83%BD+%E5%8D%83%E4%BB%A3%E7%94%B0%E5%8C%BA&", urls(0))
+        Assert.EndsWith("help.html", urls(1))
+    End Sub
+End Class

@@ -570,11 +570,11 @@ Partial Public Class FamilyTree
             If e.PageSettings.Landscape = True Then
                 ' In landscape the printable area is still reported in portrait terms, so width
                 ' and height are swapped here and again when the drawing area is set.
-                prw = e.PageSettings.PrintableArea.Height - e.PageSettings.PrintableArea.Y        '余裕幅
-                prh = e.PageSettings.PrintableArea.Width - e.PageSettings.PrintableArea.X         '余裕高
+                prw = PrintableArea(e).Height - PrintableArea(e).Y        '余裕幅
+                prh = PrintableArea(e).Width - PrintableArea(e).X         '余裕高
             Else
-                prw = e.PageSettings.PrintableArea.Width - e.PageSettings.PrintableArea.X         '余裕幅
-                prh = e.PageSettings.PrintableArea.Height - e.PageSettings.PrintableArea.Y        '余裕高
+                prw = PrintableArea(e).Width - PrintableArea(e).X         '余裕幅
+                prh = PrintableArea(e).Height - PrintableArea(e).Y        '余裕高
             End If
 
             ' mm is height over width of the usable page, so any width times mm gives the matching
@@ -649,15 +649,15 @@ Partial Public Class FamilyTree
                 If .Landscape = True Then
                     ' From here PrintDrawX and PrintDrawY hold the page position of the image, not
                     ' the chart offset they held while the bitmap was drawn.
-                    PrintDrawX = e.PageSettings.PrintableArea.Y
-                    PrintDrawY = e.PageSettings.PrintableArea.X
-                    PrintDrawWidth = e.PageSettings.PrintableArea.Height - .Margins.Top - .Margins.Bottom
-                    PrintDrawHeight = e.PageSettings.PrintableArea.Width - .Margins.Left - .Margins.Right
+                    PrintDrawX = PrintableArea(e).Y
+                    PrintDrawY = PrintableArea(e).X
+                    PrintDrawWidth = PrintableArea(e).Height - .Margins.Top - .Margins.Bottom
+                    PrintDrawHeight = PrintableArea(e).Width - .Margins.Left - .Margins.Right
                 Else
-                    PrintDrawX = e.PageSettings.PrintableArea.X
-                    PrintDrawY = e.PageSettings.PrintableArea.Y
-                    PrintDrawWidth = e.PageSettings.PrintableArea.Width - .Margins.Left - .Margins.Right
-                    PrintDrawHeight = e.PageSettings.PrintableArea.Height - .Margins.Top - .Margins.Bottom
+                    PrintDrawX = PrintableArea(e).X
+                    PrintDrawY = PrintableArea(e).Y
+                    PrintDrawWidth = PrintableArea(e).Width - .Margins.Left - .Margins.Right
+                    PrintDrawHeight = PrintableArea(e).Height - .Margins.Top - .Margins.Bottom
                 End If
             End With
 

@@ -18,8 +18,8 @@ Public Class clsFile
             Dim Pos As Integer
             Dim FolderPath As String
             ' The folder is everything before the last "\": "C:\tree\a.txt" gives Pos 7 and
-            ' "C:\tree". With no "\", Pos is -1, Mid raises, and the result is False.
-            Pos = FilePath.LastIndexOf("\")
+            ' "C:\tree" ("/" counts as "\"). With neither, Pos is -1, Mid raises, and the result is False.
+            Pos = Replace(FilePath, "/", "\").LastIndexOf("\")
             FolderPath = Mid(FilePath, 1, Pos)
             ' Dir returns "" when the folder is missing, and only then is the user asked.
             If Dir(FolderPath, FileAttribute.Directory) = "" Then

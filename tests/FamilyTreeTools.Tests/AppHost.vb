@@ -18,6 +18,7 @@ Public Module AppHost
             If _main Is Nothing OrElse _main.IsDisposed Then
                 Directory.SetCurrentDirectory(Application.StartupPath)
                 File.Delete("FamilyTreeSetting.xml")
+                File.Delete("Language")
                 _main = FamilyTreeTools.My.MyProject.Forms.FamilyTree
                 _main.Show()
                 Application.DoEvents()

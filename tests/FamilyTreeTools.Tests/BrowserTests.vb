@@ -56,6 +56,7 @@ Public Class BrowserTests
         f.txtAddress.Text = "東京都 千代田区"
         Dim opened = Browser()
         f.btnMap.PerformClick()
+        opened(1)
         f.mnuHelpOnline.PerformClick()
         Dim urls = opened(2)
         Assert.Contains("q=%E6%9D%B1%E4%BA%AC%E9%83%BD+%E5%8D%83%E4%BB%A3%E7%94%B0%E5%8C%BA&", urls(0))

@@ -1,0 +1,51 @@
+Imports FamilyTreeTools
+Imports NPOI.HSSF.UserModel
+
+<Collection("App")>
+Public Class ExcelTests
+    <Fact>
+    Public Sub ExportFillsTheFourSheetsOfTheTemplate()
+        Dim f = BuildTree()
+        f.mnuExportExcel.PerformClick()
+        Dim window = Application.OpenForms.Cast(Of Form).Single(Function(fm) fm.Text = "Excel")
+        Dim cells = Function(sheet As String) window.Controls.Find(sheet, True).OfType(Of DataGridView).Single().Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)))).ToList()
+        Dim persons = cells("個人情報")
+        Assert.Equal(5, persons.Count)
+        Assert.Contains("太郎", persons(1))
+        Assert.Contains("山田家", String.Join(vbLf, cells("家族情報")))
+        Assert.Contains("本家", String.Join(vbLf, cells("関係情報")))
+        window.Close()
+
+        NewTree()
+        Answer(Sub() f.mnuExportExcel.PerformClick(), Expect("出力する情報がありません", "OK"))
+    End Sub
+
+    <Fact>
+    Public Sub ImportAddsThePersonsOfTheSheetAndCancelChangesNothing()
+        Dim f = BuildTree()
+        Dim xls = Path.Combine(TempDir(), "persons.xls")
+        Dim book As New HSSFWorkbook()
+        Dim sheet = book.CreateSheet("個人情報")
+        Dim rows = {New String() {"姓", "名", "生年月日", "性別"},
+                    New String() {"佐藤", "一子", "1980/02/03", "女"},
+                    New String() {"佐藤", "二郎", "1982/04/05", "男"}}
+        For r = 0 To 2
+            Dim row = sheet.CreateRow(r)
+            For c = 0 To 3
+                row.CreateCell(c).SetCellValue(rows(r)(c))
+            Next
+        Next
+        Using fs As New FileStream(xls, FileMode.Create)
+            book.Write(fs)
+        End Using
+
+        Answer(Sub() f.mnuInportExcel.PerformClick(), Press("Cancel"))
+        Assert.Equal(4, Field(Of clsPerson())(f, "xPerson").Length)
+        Answer(Sub() f.mnuInportExcel.PerformClick(), FileName(xls))
+        Dim persons = Field(Of clsPerson())(f, "xPerson")
+        Assert.Equal(6, persons.Length)
+        Assert.Equal({"佐藤 一子", "佐藤 二郎"}, persons.Skip(4).Select(Function(p) p.LastName & " " & p.FirstName))
+        Assert.Equal({#2/3/1980#, #4/5/1982#}, persons.Skip(4).Select(Function(p) p.BirthDay))
+        Assert.Equal({2, 1}, persons.Skip(4).Select(Function(p) p.Sex))
+    End Sub
+End Class

@@ -409,7 +409,10 @@ Partial Public Class FamilyTree
         DrawGraphicsFamilyTree(g, 0, 0, nPicLeft, nPicTop)
 
         g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBilinear
-        bmP.Save(strPublicFile, System.Drawing.Imaging.ImageFormat.Png)
+        ' Saved through a stream, so that the "\" path also works under Mono.
+        Using fsPublic As New System.IO.FileStream(strPublicFile, System.IO.FileMode.Create)
+            bmP.Save(fsPublic, System.Drawing.Imaging.ImageFormat.Png)
+        End Using
         g.Dispose()
         bmP.Dispose()
 

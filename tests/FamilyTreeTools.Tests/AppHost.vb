@@ -17,8 +17,10 @@ Public Module AppHost
         Get
             If _main Is Nothing OrElse _main.IsDisposed Then
                 Directory.SetCurrentDirectory(Application.StartupPath)
-                File.Delete("FamilyTreeSetting.xml")
-                File.Delete("Language")
+                If _main Is Nothing Then
+                    File.Delete("FamilyTreeSetting.xml")
+                    File.Delete("Language")
+                End If
                 _main = FamilyTreeTools.My.MyProject.Forms.FamilyTree
                 _main.Show()
                 Application.DoEvents()

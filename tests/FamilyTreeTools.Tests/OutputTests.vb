@@ -126,4 +126,30 @@ Public Class OutputTests
         Answer(Sub() f.Close(), Press("No"))
         Assert.True(Main.mnuPrint.Enabled)
     End Sub
+    <Fact>
+    Public Sub PublishWritesTheUpdateFilesWithHiddenFieldsBlankedAndItsPicture()
+        Dim f = BuildTree()
+        Drag(Field(Of ctrlPerson())(f, "objPerson")(0).lblName, 0, 0)
+        f.txtAddress.Text = "東京都千代田区"
+        Dim update = Path.Combine(Application.StartupPath, "_update")
+        Answer(Sub() f.mnuPublicUpdate.PerformClick(),
+               Sub(fm)
+                   CType(fm, PublicMakeFile).chkFile2_Address.Checked = False
+                   CType(fm, PublicMakeFile).btnOK.PerformClick()
+               End Sub,
+               Sub(fm)
+                   'the files stand while the update window is open
+                   Assert.EndsWith("_update", CType(fm, PublicUpdate).txtFilePath.Text)
+                   Dim kkz = File.ReadAllText(Path.Combine(update, "UpdateFamilyTree.kkz"))
+                   Assert.Contains("太郎", kkz)
+                   Assert.DoesNotContain("千代田", kkz)
+                   Assert.True(File.Exists(Path.Combine(update, "UpdateFamilyTree.kkzf")))
+                   Assert.True(File.Exists(Path.Combine(update, "UpdateFamilyTree.kkzr")))
+                   Using png As New Bitmap(Path.Combine(update, "UpdateFamilyTree.png"))
+                       Assert.True(png.Width > 300)
+                   End Using
+                   fm.Close()
+               End Sub)
+        Assert.False(Directory.Exists(update))
+    End Sub
 End Class

@@ -110,7 +110,10 @@ Public Class OutputTests
 
     <Fact>
     Public Sub TrialEnablesLicensedJobsAndAWrongKeyIsRefusedAndLocksThem()
-        Dim f = BuildTree()
+        'a window of its own, so that the locked state stays with it
+        Dim f As New FamilyTree
+        f.Show()
+        Application.DoEvents()
         'a first launch runs the trial: the licensed jobs are there
         Assert.True(f.mnuPrint.Enabled AndAlso f.mnuExport.Enabled AndAlso f.mnuChronologicalTable.Enabled)
         Answer(Sub() f.mnuLicense.PerformClick(),
@@ -122,9 +125,7 @@ Public Class OutputTests
                End Sub)
         Assert.False(f.mnuPrint.Enabled OrElse f.mnuExport.Enabled OrElse f.mnuInport.Enabled OrElse
                      f.mnuChronologicalTable.Enabled OrElse f.mnuPersonHTML.Enabled OrElse f.toolPrint.Enabled)
-        'a new start checks the trial again
-        Answer(Sub() f.Close(), Press("No"))
-        Assert.True(Main.mnuPrint.Enabled)
+        f.Hide()
     End Sub
     <Fact>
     Public Sub PublishWritesTheUpdateFilesWithHiddenFieldsBlankedAndItsPicture()

@@ -19,6 +19,8 @@ Public Class FileTests
         Dim after = Field(Of clsPerson())(f, "xPerson").Select(Function(p) p.FirstName & p.X & "," & p.Y & ":" & p.SpouseID & p.DadID & p.MamID).ToList()
         Assert.Equal(before, after)
         Assert.Equal("0,1,2,3", Field(Of clsFamily())(f, "xFamily")(0).FamilyIDs)
+        Assert.Equal("山田家", Field(Of Label())(f, "objFamily")(0).Text)
+        Assert.Equal("本家", Field(Of Label())(f, "objRelation")(0).Text)
         Assert.Equal("0", Field(Of clsRelation())(f, "xRelation")(0).ArrowIDs1)
         Assert.Equal("tree.kkz", f.tabMain.TabPages(0).Text)
     End Sub

@@ -658,11 +658,11 @@ Public Class ChronologicalTable
             If e.PageSettings.Landscape = True Then
                 ' PrintableArea is given in portrait orientation even for landscape pages, so
                 ' width and height are swapped here.
-                FromWidth = e.PageSettings.PrintableArea.Height - e.PageSettings.PrintableArea.Y
-                FromHeight = e.PageSettings.PrintableArea.Width - e.PageSettings.PrintableArea.X
+                FromWidth = PrintableArea(e.PageSettings).Height - PrintableArea(e.PageSettings).Y
+                FromHeight = PrintableArea(e.PageSettings).Width - PrintableArea(e.PageSettings).X
             Else
-                FromWidth = e.PageSettings.PrintableArea.Width - e.PageSettings.PrintableArea.X
-                FromHeight = e.PageSettings.PrintableArea.Height - e.PageSettings.PrintableArea.Y
+                FromWidth = PrintableArea(e.PageSettings).Width - PrintableArea(e.PageSettings).X
+                FromHeight = PrintableArea(e.PageSettings).Height - PrintableArea(e.PageSettings).Y
             End If
             Dim nDateitir As Single
             Dim nToWidth As Single
@@ -715,17 +715,17 @@ Public Class ChronologicalTable
             Dim PrintHeight As Single
             Dim PrintWidth As Single
             If PageD.Landscape = True Then  '面の向き = 横 = 2
-                PrintTop = PageD.PrintableArea.Y
-                PrintLeft = PageD.PrintableArea.X
+                PrintTop = PrintableArea(PageD).Y
+                PrintLeft = PrintableArea(PageD).X
                 ' OriginAtMargins is set in BeginPrint, so the drawable size is the printable area
                 ' less both margins.
-                PrintWidth = PageD.PrintableArea.Height - PageD.Margins.Top - PageD.Margins.Bottom
-                PrintHeight = PageD.PrintableArea.Width - PageD.Margins.Left - PageD.Margins.Right
+                PrintWidth = PrintableArea(PageD).Height - PageD.Margins.Top - PageD.Margins.Bottom
+                PrintHeight = PrintableArea(PageD).Width - PageD.Margins.Left - PageD.Margins.Right
             Else
-                PrintTop = PageD.PrintableArea.X
-                PrintLeft = PageD.PrintableArea.Y
-                PrintWidth = PageD.PrintableArea.Width - PageD.Margins.Left - PageD.Margins.Right
-                PrintHeight = PageD.PrintableArea.Height - PageD.Margins.Top - PageD.Margins.Bottom
+                PrintTop = PrintableArea(PageD).X
+                PrintLeft = PrintableArea(PageD).Y
+                PrintWidth = PrintableArea(PageD).Width - PageD.Margins.Left - PageD.Margins.Right
+                PrintHeight = PrintableArea(PageD).Height - PageD.Margins.Top - PageD.Margins.Bottom
             End If
 
             e.Graphics.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic

@@ -570,11 +570,11 @@ Partial Public Class FamilyTree
             If e.PageSettings.Landscape = True Then
                 ' In landscape the printable area is still reported in portrait terms, so width
                 ' and height are swapped here and again when the drawing area is set.
-                prw = PrintableArea(e).Height - PrintableArea(e).Y        '余裕幅
-                prh = PrintableArea(e).Width - PrintableArea(e).X         '余裕高
+                prw = PrintableArea(e.PageSettings).Height - PrintableArea(e.PageSettings).Y        '余裕幅
+                prh = PrintableArea(e.PageSettings).Width - PrintableArea(e.PageSettings).X         '余裕高
             Else
-                prw = PrintableArea(e).Width - PrintableArea(e).X         '余裕幅
-                prh = PrintableArea(e).Height - PrintableArea(e).Y        '余裕高
+                prw = PrintableArea(e.PageSettings).Width - PrintableArea(e.PageSettings).X         '余裕幅
+                prh = PrintableArea(e.PageSettings).Height - PrintableArea(e.PageSettings).Y        '余裕高
             End If
 
             ' mm is height over width of the usable page, so any width times mm gives the matching
@@ -649,15 +649,15 @@ Partial Public Class FamilyTree
                 If .Landscape = True Then
                     ' From here PrintDrawX and PrintDrawY hold the page position of the image, not
                     ' the chart offset they held while the bitmap was drawn.
-                    PrintDrawX = PrintableArea(e).Y
-                    PrintDrawY = PrintableArea(e).X
-                    PrintDrawWidth = PrintableArea(e).Height - .Margins.Top - .Margins.Bottom
-                    PrintDrawHeight = PrintableArea(e).Width - .Margins.Left - .Margins.Right
+                    PrintDrawX = PrintableArea(e.PageSettings).Y
+                    PrintDrawY = PrintableArea(e.PageSettings).X
+                    PrintDrawWidth = PrintableArea(e.PageSettings).Height - .Margins.Top - .Margins.Bottom
+                    PrintDrawHeight = PrintableArea(e.PageSettings).Width - .Margins.Left - .Margins.Right
                 Else
-                    PrintDrawX = PrintableArea(e).X
-                    PrintDrawY = PrintableArea(e).Y
-                    PrintDrawWidth = PrintableArea(e).Width - .Margins.Left - .Margins.Right
-                    PrintDrawHeight = PrintableArea(e).Height - .Margins.Top - .Margins.Bottom
+                    PrintDrawX = PrintableArea(e.PageSettings).X
+                    PrintDrawY = PrintableArea(e.PageSettings).Y
+                    PrintDrawWidth = PrintableArea(e.PageSettings).Width - .Margins.Left - .Margins.Right
+                    PrintDrawHeight = PrintableArea(e.PageSettings).Height - .Margins.Top - .Margins.Bottom
                 End If
             End With
 

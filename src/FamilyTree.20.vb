@@ -205,12 +205,4 @@ Partial Public Class FamilyTree
 
 #End Region
 
-    '印刷可能領域(Mono は PrintableArea を返さないため、その時は用紙全体)
-    Private Function PrintableArea(ByVal e As System.Drawing.Printing.PrintPageEventArgs) As RectangleF
-        If e.PageSettings.PrintableArea.IsEmpty Then
-            Return New RectangleF(0, 0, e.PageSettings.PaperSize.Width, e.PageSettings.PaperSize.Height)
-        End If
-        Return e.PageSettings.PrintableArea
-    End Function
-
 End Class

@@ -133,4 +133,15 @@ Module basFunction
         End If
     End Sub
 
+    ''' <summary>
+    ''' 印刷可能領域を返します。
+    ''' </summary>
+    ''' <remarks>Mono は PrintableArea を返さない(空)ため、その時は用紙全体を返します。</remarks>
+    Public Function PrintableArea(ByVal PageSettings As System.Drawing.Printing.PageSettings) As RectangleF
+        If PageSettings.PrintableArea.IsEmpty Then
+            Return New RectangleF(0, 0, PageSettings.PaperSize.Width, PageSettings.PaperSize.Height)
+        End If
+        Return PageSettings.PrintableArea
+    End Function
+
 End Module

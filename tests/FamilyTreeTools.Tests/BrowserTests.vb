@@ -38,6 +38,11 @@ Public Class BrowserTests
                    Dim t = CType(fm, ChronologicalTable)
                    Dim names = Function() t.spliterSub.Panel1.Controls.OfType(Of Label)().Where(Function(l) TypeOf l.Tag Is Integer AndAlso l.Text <> "").Select(Function(l) l.Text).ToList()
                    Assert.Equal({"山田 太郎", "山田 花子", "山田 一郎", "山田 次郎"}, names())
+                   'its printed page, caught before it reaches the printer
+                   Dim controller As New Printing.PreviewPrintController
+                   t.PrintDocument.PrintController = controller
+                   t.toolPrint.PerformClick()
+                   Assert.Single(controller.GetPreviewPageInfo())
                    t.lstView.SelectedIndex = 3
                    Assert.Equal({"山田 花子"}, names())
                    t.toolPersonHTML.PerformClick()
@@ -61,5 +66,13 @@ Public Class BrowserTests
         Dim urls = opened(2)
         Assert.Contains("q=%E6%9D%B1%E4%BA%AC%E9%83%BD+%E5%8D%83%E4%BB%A3%E7%94%B0%E5%8C%BA&", urls(0))
         Assert.EndsWith("help.html", urls(1))
+
+        'a relation that links to a page opens it on a double-click
+        Dim label = Field(Of Label())(f, "objRelation")(0)
+        Drag(label, 0, 0)
+        f.optRelationApp2.Checked = True
+        f.txtRelationApp.Text = "http://localhost/family page"
+        label.GetType().GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(label, {EventArgs.Empty})
+        Assert.Equal("http://localhost/family page", opened(3)(2))
     End Sub
 End Class

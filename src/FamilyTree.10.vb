@@ -788,6 +788,8 @@ Partial Public Class FamilyTree
                 tabMainPage.Controls.Add(objRelationPic(wIndex))
 
                 objRelation(wIndex).AutoSize = True
+                ' Mono sizes an auto-sized bordered label without its border and then draws no GDI text in it.
+                objRelation(wIndex).UseCompatibleTextRendering = True
                 objRelation(wIndex).Cursor = Cursors.SizeAll
                 ' Tag carries the relation index that click handlers read back through sender.Tag.
                 objRelation(wIndex).Tag = wIndex

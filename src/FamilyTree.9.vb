@@ -612,6 +612,8 @@ Partial Public Class FamilyTree
                     Me.tabMainPage.Controls.Add(objFamilyPic(i))
 
                     objFamily(i).AutoSize = True
+                    ' Mono sizes an auto-sized bordered label without its border and then draws no GDI text in it.
+                    objFamily(i).UseCompatibleTextRendering = True
                     objFamily(i).Cursor = System.Windows.Forms.Cursors.Hand
 
                     ' Tag holds the array index, which equals the family ID.

@@ -18,6 +18,8 @@ Public Module AppHost
             If _main Is Nothing OrElse _main.IsDisposed Then
                 Directory.SetCurrentDirectory(Application.StartupPath)
                 If _main Is Nothing Then
+                    ' My.Application's Run sets this (its UseCompatibleTextRendering is False) before the first window.
+                    Application.SetCompatibleTextRenderingDefault(False)
                     File.Delete("FamilyTreeSetting.xml")
                     File.Delete("Language")
                 End If

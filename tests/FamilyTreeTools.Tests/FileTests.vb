@@ -21,6 +21,12 @@ Public Class FileTests
         Assert.Equal("0,1,2,3", Field(Of clsFamily())(f, "xFamily")(0).FamilyIDs)
         Assert.Equal("山田家", Field(Of Label())(f, "objFamily")(0).Text)
         Assert.Equal("本家", Field(Of Label())(f, "objRelation")(0).Text)
+        For Each l In {Field(Of Label())(f, "objFamily")(0), Field(Of Label())(f, "objRelation")(0)}
+            Using bmp As New Bitmap(l.Width, l.Height)
+                l.DrawToBitmap(bmp, New Rectangle(0, 0, l.Width, l.Height))
+                Assert.True(Enumerable.Range(2, l.Width - 4).Any(Function(x) Enumerable.Range(2, l.Height - 4).Any(Function(y) bmp.GetPixel(x, y).GetBrightness() < 0.2)), l.Text & " is drawn")
+            End Using
+        Next
         Assert.Equal("0", Field(Of clsRelation())(f, "xRelation")(0).ArrowIDs1)
         Assert.Equal("tree.kkz", f.tabMain.TabPages(0).Text)
     End Sub

@@ -382,7 +382,7 @@ Partial Public Class FamilyTree
                         If Dir(xRelation(sender.Tag).AppPath, vbNormal) <> "" Then
                             ' This starts this application's own executable with the quoted link
                             ' path as its argument, not the linked file itself.
-                            Process.Start(Application.StartupPath & "\" & GetFileNameFromFilePath(Application.ExecutablePath), """" & xRelation(sender.Tag).AppPath & """")
+                            Process.Start(Application.ExecutablePath, """" & xRelation(sender.Tag).AppPath & """")
                         Else
                             MsgBox("ファイルが見つかりません。" & vbCrLf & "リンクファイルを確認してください。", MsgBoxStyle.Exclamation, "ダブルクリックアクション")
                         End If

@@ -153,7 +153,6 @@ Partial Class ChronologicalTable
         '
         Me.lstView.Dock = System.Windows.Forms.DockStyle.Fill
         Me.lstView.FormattingEnabled = True
-        Me.lstView.ItemHeight = 12
         Me.lstView.Location = New System.Drawing.Point(0, 0)
         Me.lstView.Name = "lstView"
         Me.lstView.Size = New System.Drawing.Size(112, 424)

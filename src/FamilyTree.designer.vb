@@ -1653,7 +1653,6 @@ Partial Class FamilyTree
         Me.cmbSpouse.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbSpouse.FormattingEnabled = True
         Me.cmbSpouse.IntegralHeight = False
-        Me.cmbSpouse.ItemHeight = 12
         Me.cmbSpouse.Location = New System.Drawing.Point(62, 219)
         Me.cmbSpouse.Name = "cmbSpouse"
         Me.cmbSpouse.Size = New System.Drawing.Size(206, 20)

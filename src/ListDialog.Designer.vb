@@ -64,7 +64,6 @@ Partial Class ListDialog
         'lstObject
         '
         Me.lstObject.FormattingEnabled = True
-        Me.lstObject.ItemHeight = 12
         Me.lstObject.Location = New System.Drawing.Point(9, 6)
         Me.lstObject.Name = "lstObject"
         Me.lstObject.Size = New System.Drawing.Size(251, 364)

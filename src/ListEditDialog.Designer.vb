@@ -72,7 +72,6 @@ Partial Class ListEditDialog
 		'lstObject
 		'
 		Me.lstObject.FormattingEnabled = True
-		Me.lstObject.ItemHeight = 12
 		Me.lstObject.Location = New System.Drawing.Point(2, 3)
 		Me.lstObject.Name = "lstObject"
 		Me.lstObject.Size = New System.Drawing.Size(212, 364)

@@ -446,7 +446,6 @@ Partial Class SettingForm
         'lstPerson_DisplayItem
         '
         Me.lstPerson_DisplayItem.FormattingEnabled = True
-        Me.lstPerson_DisplayItem.ItemHeight = 12
         Me.lstPerson_DisplayItem.Items.AddRange(New Object() {"1:かな", "2:ﾆｯｸﾈｰﾑ", "3:生年月日", "4:死亡日", "5:血液型", "6:郵便番号", "7:住所", "8:電話番号", "9:携帯番号", "10:メモ"})
         Me.lstPerson_DisplayItem.Location = New System.Drawing.Point(336, 140)
         Me.lstPerson_DisplayItem.Name = "lstPerson_DisplayItem"

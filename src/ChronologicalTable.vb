@@ -608,11 +608,14 @@ Public Class ChronologicalTable
         End Select
 
         PrintPreviewDialog.Document = PrintDocument
+        ' Mono's preview leaves its own controller on the document, so the printer's is put back afterwards.
+        Dim Controller As System.Drawing.Printing.PrintController = PrintDocument.PrintController
         Try
             PrintPreviewDialog.ShowDialog(Me)
         Catch ex As Exception
             MsgBox("印刷に失敗しました。プリンタなどの設定が正しいか確かめてください。", MsgBoxStyle.Critical, "印刷エラー(プレビューから)")
         End Try
+        PrintDocument.PrintController = Controller
 
     End Sub
     ''' <summary>

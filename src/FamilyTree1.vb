@@ -183,6 +183,8 @@ Partial Public Class FamilyTree
     Private Sub PrintPreviewProc()
         ' ドキュメントの割り当てと表示
         PrintPreviewDialog.Document = PrintDocument
+        ' Mono's preview leaves its own controller on the document, so the printer's is put back afterwards.
+        Dim Controller As System.Drawing.Printing.PrintController = PrintDocument.PrintController
         ' Printer errors raised while building the preview are caught here and shown as a message
         ' instead of ending the program.
         Try
@@ -190,6 +192,7 @@ Partial Public Class FamilyTree
         Catch ex As Exception
             MsgBox("印刷に失敗しました。プリンタなどの設定が正しいか確かめてください。", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "印刷エラー(プレビューから)")
         End Try
+        PrintDocument.PrintController = Controller
     End Sub
     Private Sub mnuPrintSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPrintSetup.Click
         ' A new dialog is created on each call. Its settings are written to the PrintDocument page

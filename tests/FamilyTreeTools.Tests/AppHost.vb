@@ -99,7 +99,7 @@ Public Module AppHost
         Return s
     End Function
 
-    Private Function FindAll(c As Control) As IEnumerable(Of Control)
+    Public Function FindAll(c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control).SelectMany(Function(ch) {ch}.Concat(FindAll(ch)))
     End Function
 

@@ -38,6 +38,10 @@ Public Class BrowserTests
                    Dim t = CType(fm, ChronologicalTable)
                    Dim names = Function() t.spliterSub.Panel1.Controls.OfType(Of Label)().Where(Function(l) TypeOf l.Tag Is Integer AndAlso l.Text <> "").Select(Function(l) l.Text).ToList()
                    Assert.Equal({"山田 太郎", "山田 花子", "山田 一郎", "山田 次郎"}, names())
+                   'the preview hands the document back with the printer's controller
+                   Dim printer = t.PrintDocument.PrintController
+                   t.toolPrintPreview.PerformClick()
+                   Assert.Same(printer, t.PrintDocument.PrintController)
                    'its printed page, caught before it reaches the printer
                    Dim controller As New Printing.PreviewPrintController
                    t.PrintDocument.PrintController = controller
@@ -47,7 +51,8 @@ Public Class BrowserTests
                    Assert.Equal({"山田 花子"}, names())
                    t.toolPersonHTML.PerformClick()
                    t.toolExit.PerformClick()
-               End Sub)
+               End Sub,
+               Sub(preview) preview.Close())
         Assert.Equal({"outputPersonList.html"}, opened(1))
         Dim html = Net.WebUtility.HtmlDecode(File.ReadAllText("outputPersonList.html"))
         Assert.Contains("山田 花子", html)

@@ -10,6 +10,12 @@ Public Class OutputTests
     <Fact>
     Public Sub PageSetupAndPrintDrawTheTreeOnThePage()
         Dim f = BuildTree()
+        Answer(Sub() f.mnuPrintSetup.PerformClick(),
+               Sub(fm)
+                   FindAll(fm).OfType(Of RadioButton).First(Function(r) r.Text.Replace("&", "") = "Landscape").Checked = True
+                   Press("OK")(fm)
+               End Sub)
+        Assert.True(f.PrintDocument.DefaultPageSettings.Landscape)
         'the page that mnuPrint renders, caught before it reaches the printer
         Dim controller As New PreviewPrintController
         f.PrintDocument.PrintController = controller

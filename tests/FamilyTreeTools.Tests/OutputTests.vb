@@ -152,9 +152,12 @@ Public Class OutputTests
                    Assert.DoesNotContain("千代田", kkz)
                    Assert.True(File.Exists(Path.Combine(update, "UpdateFamilyTree.kkzf")))
                    Assert.True(File.Exists(Path.Combine(update, "UpdateFamilyTree.kkzr")))
-                   Using png As New Bitmap(Path.Combine(update, "UpdateFamilyTree.png"))
-                       Assert.True(png.Width > 300)
-                   End Using
+                   CType(fm, PublicUpdate).btnPublicImage.PerformClick()
+                   fm.Close()
+               End Sub,
+               Sub(fm)
+                   'the update picture, shown by its viewer
+                   Assert.True(CType(fm, PublicImage).picImage.Image.Width > 300)
                    fm.Close()
                End Sub)
         Assert.False(Directory.Exists(update))

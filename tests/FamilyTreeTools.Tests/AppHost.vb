@@ -23,7 +23,7 @@ Public Module AppHost
                     File.Delete("FamilyTreeSetting.xml")
                     File.Delete("Language")
                 End If
-                _main = FamilyTreeTools.My.MyProject.Forms.FamilyTree
+                _main = If(_main Is Nothing, FamilyTreeTools.My.MyProject.Forms.FamilyTree, NewWindow())
                 _main.Show()
                 Application.DoEvents()
                 StartTab = _main.tabMain.TabPages(0).Text
@@ -32,6 +32,23 @@ Public Module AppHost
             Return _main
         End Get
     End Property
+
+    ''' <summary>
+    ''' A FamilyTree window of its own. Mono's engine-less WebBrowser now and then throws inside Navigate while a
+    ''' later window is made (the designer sets webPR.Url); the window is then made again.
+    ''' </summary>
+    Public Function NewWindow() As FamilyTree
+        For attempt = 1 To 3
+            Try
+                Return New FamilyTree
+            Catch ex As NullReferenceException When attempt < 3
+                GC.Collect()
+                GC.WaitForPendingFinalizers()
+                Application.DoEvents()
+            End Try
+        Next
+        Return Nothing
+    End Function
 
     ''' <summary>A new empty tree, with no question about the old one.</summary>
     Public Function NewTree() As FamilyTree

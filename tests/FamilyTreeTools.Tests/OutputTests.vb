@@ -117,7 +117,7 @@ Public Class OutputTests
     <Fact>
     Public Sub TrialEnablesLicensedJobsAndAWrongKeyIsRefusedAndLocksThem()
         'a window of its own, so that the locked state stays with it
-        Dim f As New FamilyTree
+        Dim f = NewWindow()
         f.Show()
         Application.DoEvents()
         'a first launch runs the trial: the licensed jobs are there

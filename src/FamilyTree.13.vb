@@ -363,20 +363,19 @@ Partial Public Class FamilyTree
         mlt = False
         If MultiSelectFlag() = True Then mlt = True
 
-        ' The current item of the active tab is clicked first so the menu acts on it, keeping any
-        ' multi-selection when one exists.
+        ' The current item of the active tab, when there is one, is clicked first so the menu acts
+        ' on it, keeping any multi-selection when one exists.
         Select Case tabEdit.SelectedIndex
             Case 0
                 ' Here the current item's ID, not a list position, indexes the control array, so
-                ' IDs must match array indices. The current person, family or relation of the
-                ' active tab must be set before the menu opens.
-                ClickPerson(objPerson(xNowPerson.ID), False, True, True, mlt)
+                ' IDs must match array indices.
+                If Not xNowPerson Is Nothing Then ClickPerson(objPerson(xNowPerson.ID), False, True, True, mlt)
 
             Case 1
-                ClickFamily(objFamily(xNowFamily.ID), False, True, True, mlt)
+                If Not xNowFamily Is Nothing Then ClickFamily(objFamily(xNowFamily.ID), False, True, True, mlt)
 
             Case 2
-                ClickRelation(objRelation(xNowRelation.ID), False, True, True, mlt)
+                If Not xNowRelation Is Nothing Then ClickRelation(objRelation(xNowRelation.ID), False, True, True, mlt)
 
         End Select
 

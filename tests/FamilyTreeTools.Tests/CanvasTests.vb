@@ -66,4 +66,15 @@ Public Class CanvasTests
         f.toolDrawPer.SelectedItem = "100%"
         Assert.Equal(width, Field(Of ctrlPerson())(f, "objPerson")(0).Width)
     End Sub
+
+    <Fact>
+    Public Sub CanvasMenuOpensOnAnEmptyTreeAndMakesAPerson()
+        Dim f = NewTree()
+        f.cmnuMain.Show(f.picMain, New Point(50, 50))
+        Application.DoEvents()
+        Assert.True(f.cmnuMain.Visible)
+        f.cmnuNewPerson.PerformClick()
+        f.cmnuMain.Close()
+        Assert.Single(Field(Of clsPerson())(f, "xPerson"))
+    End Sub
 End Class

@@ -23,9 +23,17 @@ Public Class ViewTests
         Assert.False(Field(Of Label())(f, "objRelation")(0).Visible)
         f.mnuDispRelationObject.PerformClick()
         Assert.True(Field(Of Label())(f, "objRelation")(0).Visible)
+        'the grid: a line every 100 px (150 px at 150 %), none when it is off
+        Dim gridLine = Function(x As Integer) Canvas(f).GetPixel(x, 250).ToArgb() <> Canvas(f).GetPixel(x + 20, 250).ToArgb()
+        Assert.False(gridLine(200))
         f.mnuDispGrid.PerformClick()
         Assert.True(f.mnuDispGrid.Checked)
+        Assert.True(gridLine(200))
+        f.toolDrawPer.SelectedItem = "150%"
+        Assert.True(gridLine(300) And Not gridLine(200))
+        f.toolDrawPer.SelectedItem = "100%"
         f.mnuDispGrid.PerformClick()
+        Assert.False(gridLine(200))
         Dim width = f.tabMain.Width
         f.toolDispInfo.PerformClick()
         Assert.NotEqual(width, f.tabMain.Width)

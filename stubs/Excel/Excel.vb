@@ -155,16 +155,35 @@ Public Class Worksheet
         Return New Range(Me, address)
     End Function
 
-    '貼り付け: クリップボードのタブ区切りテキストを選択セルから書き込む
+    '貼り付け: クリップボードのタブ区切りテキストを選択セルから書き込む。
+    '" で始まるセルは閉じる " までが一つのセルで(タブ・改行を含む)、その中の "" は " 一つ
     Public Sub Paste()
-        Dim text = Clipboard.GetText()
-        Dim lines = text.Replace(vbCrLf, vbLf).Split(ControlChars.Lf)
-        For r = 0 To lines.Length - 1
-            If r = lines.Length - 1 AndAlso lines(r) = "" Then Exit For
-            Dim values = lines(r).Split(ControlChars.Tab)
+        Dim text = Clipboard.GetText().Replace(vbCrLf, vbLf)
+        Dim rows As New List(Of List(Of String)) From {New List(Of String)}
+        Dim cell As New Text.StringBuilder()
+        Dim i = 0
+        Do While i < text.Length
+            If cell.Length = 0 AndAlso text(i) = """"c Then
+                i += 1
+                Do While i < text.Length AndAlso Not (text(i) = """"c AndAlso (i + 1 = text.Length OrElse text(i + 1) <> """"c))
+                    If text(i) = """"c Then i += 1
+                    cell.Append(text(i))
+                    i += 1
+                Loop
+            ElseIf text(i) = ControlChars.Tab OrElse text(i) = ControlChars.Lf Then
+                rows(rows.Count - 1).Add(cell.ToString())
+                cell.Clear()
+                If text(i) = ControlChars.Lf Then rows.Add(New List(Of String))
+            Else
+                cell.Append(text(i))
+            End If
+            i += 1
+        Loop
+        If cell.Length > 0 OrElse rows(rows.Count - 1).Count > 0 Then rows(rows.Count - 1).Add(cell.ToString()) Else rows.RemoveAt(rows.Count - 1)
+        For r = 0 To rows.Count - 1
             Dim row = If(Sheet.GetRow(Selected.Row + r), Sheet.CreateRow(Selected.Row + r))
-            For c = 0 To values.Length - 1
-                row.CreateCell(Selected.Column + c).SetCellValue(values(c))
+            For c = 0 To rows(r).Count - 1
+                row.CreateCell(Selected.Column + c).SetCellValue(rows(r)(c))
             Next
         Next
         m_App.ShowWindow()

@@ -6,13 +6,15 @@ Public Class ExcelTests
     <Fact>
     Public Sub ExportFillsTheFourSheetsOfTheTemplate()
         Dim f = BuildTree()
+        f.txtFamilyMemo.Text = "一行目" & vbCrLf & "二行目"
         f.mnuExportExcel.PerformClick()
         Dim window = Application.OpenForms.Cast(Of Form).Single(Function(fm) fm.Text = "Excel")
         Dim cells = Function(sheet As String) window.Controls.Find(sheet, True).OfType(Of DataGridView).Single().Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)))).ToList()
         Dim persons = cells("個人情報")
         Assert.Equal(5, persons.Count)
         Assert.Contains("太郎", persons(1))
-        Assert.Contains("山田家", String.Join(vbLf, cells("家族情報")))
+        'a quoted cell keeps its line breaks: one family, one row
+        Assert.Equal({"ID|名称|個人ID|家族|メモ|", "0|山田家|0,1,2,3|山田 太郎" & vbLf & "山田 花子" & vbLf & "山田 一郎" & vbLf & "山田 次郎|一行目" & vbLf & "二行目|"}, cells("家族情報"))
         Assert.Contains("本家", String.Join(vbLf, cells("関係情報")))
         window.Close()
 

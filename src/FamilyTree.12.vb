@@ -517,7 +517,9 @@ Partial Public Class FamilyTree
             PrintFamilyFlag = frmPrePrint.FamilyFlag
             PrintRelationFlag = frmPrePrint.RelationFlag
             PrintFamilyID = frmPrePrint.PrintFamilyID
+            frmPrePrint.Dispose()
         Else
+            frmPrePrint.Dispose()
 
             ' Printing stops when the dialog is closed without OK, when no object type is chosen,
             ' or when the chosen family lists no IDs.

@@ -39,7 +39,9 @@ Partial Public Class FamilyTree
         frmAS = New AddSpacePoint(100, sMessage)
         If frmAS.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             i = frmAS.SpaceValue
+            frmAS.Dispose()
         Else
+            frmAS.Dispose()
             Exit Sub
         End If
 

@@ -412,9 +412,11 @@ Partial Public Class FamilyTree
                 PrintFamilyFlag = formPrePrint.FamilyFlag
                 PrintRelationFlag = formPrePrint.RelationFlag
                 PrintFamilyID = formPrePrint.PrintFamilyID
+                formPrePrint.Dispose()
 
             Else
 
+                formPrePrint.Dispose()
                 Exit Sub
 
             End If

@@ -293,6 +293,7 @@ Partial Public Class FamilyTree
             txtBirthDay.Text = frmInputWareki.SeirekiTypeString
             txtBirthDay.Select()
         End If
+        frmInputWareki.Dispose()
     End Sub
 
     Private Sub btnDeathDayWareki_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeathDayWareki.Click
@@ -305,6 +306,7 @@ Partial Public Class FamilyTree
             txtDeathDay.Text = frmInputWareki.SeirekiTypeString
             txtDeathDay.Select()
         End If
+        frmInputWareki.Dispose()
     End Sub
 
 

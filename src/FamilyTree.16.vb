@@ -733,6 +733,7 @@ Partial Public Class FamilyTree
             'ブラウザに表示
             OutputPersonHTML(objPersonHtml.OutputPersonIDs, objPersonHtml.OutputHtmlFormat)
         End If
+        objPersonHtml.Dispose()
     End Sub
 
     '******************************************************************************
@@ -746,6 +747,7 @@ Partial Public Class FamilyTree
         objTable = New ChronologicalTable(xPerson, NowOpenFile, xSetting, FreeEdition)
 
         objTable.ShowDialog(Me)
+        objTable.Dispose()
     End Sub
 
     '******************************************************************************

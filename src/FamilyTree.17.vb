@@ -359,8 +359,10 @@ Partial Public Class FamilyTree
         Dim PublicMakeFile As New PublicMakeFile
         ' Only Cancel stops here. Any other result continues to publishing.
         If PublicMakeFile.ShowDialog(Me) = DialogResult.Cancel Then
+            PublicMakeFile.Dispose()
             Exit Sub
         End If
+        PublicMakeFile.Dispose()
         '家系図更新処理用フォルダ作成
         If Not Directory.Exists(CONST_UPDATE_DIR) Then
             Directory.CreateDirectory(CONST_UPDATE_DIR)
@@ -607,6 +609,7 @@ Partial Public Class FamilyTree
             strMsg = strMsg & "このファイルと家系図Noを関連付けておきたい場合は、ファイルを保存してください。"
             MsgBox(strMsg, MsgBoxStyle.Information, "家系図Noの更新")
         End If
+        frmPublicUpdate.Dispose()
 
         '家系図更新処理用フォルダ削除
         If Directory.Exists(CONST_UPDATE_DIR) Then

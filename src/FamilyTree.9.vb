@@ -197,6 +197,7 @@ Partial Public Class FamilyTree
         Dim FrmVersion As New Version("2.1.4")
 
         FrmVersion.ShowDialog(Me)
+        FrmVersion.Dispose()
 
     End Sub
 
@@ -222,6 +223,7 @@ Partial Public Class FamilyTree
             ' On cancel the settings are read again with GetSetting.
             Call GetSetting()
         End If
+        frmSetting.Dispose()
         AdjustmentChangeFrame(False)
     End Sub
 

@@ -49,4 +49,32 @@ Public Class PersonTests
         Assert.Equal({0, 0}, {persons(1).MamID, persons(2).MamID})
         Assert.Equal("0,1,2", Field(Of clsFamily())(f, "xFamily")(0).FamilyIDs)
     End Sub
+
+    <Fact>
+    Public Sub WarekiDialogRefusesAWrongDateAndIsDisposedAfterUse()
+        Dim f = BuildTree()
+        Drag(Field(Of ctrlPerson())(f, "objPerson")(1).lblName, 0, 0)
+        f.chkDeath.Checked = True
+        Dim dialogs As New List(Of Form)
+        Dim enter = Function(era As String, wrong As String, right As String) As Action(Of Form)
+                        Return Sub(fm)
+                                   dialogs.Add(fm)
+                                   Dim w = CType(fm, InputWareki)
+                                   w.cmbWareki.Text = era
+                                   For Each d In {wrong, right}
+                                       w.txtDate.Text = d
+                                       w.OK_Button.PerformClick()
+                                   Next
+                               End Sub
+                    End Function
+        Answer(Sub() f.btnBirthDayWareki.PerformClick(), enter("昭和", "99年13月40日", "50年04月01日"), Expect("正しくありません", "OK"))
+        Answer(Sub() f.btnDeathDayWareki.PerformClick(), enter("平成", "30年02月30日", "30年01月02日"), Expect("正しくありません", "OK"))
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        Application.DoEvents()
+        Assert.True(dialogs.All(Function(d) d.IsDisposed))
+        Dim p = Field(Of clsPerson())(f, "xPerson")(1)
+        Assert.Equal({#4/1/1975#, #1/2/2018#}, {p.BirthDay, CDate(p.DeathDay)})
+        Assert.True(f.Visible)
+    End Sub
 End Class

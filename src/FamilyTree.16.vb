@@ -666,6 +666,13 @@ Partial Public Class FamilyTree
             xPerson = xComPerson
             xFamily = xComFamily
             xRelation = xComRelation
+            ' The cards, the panels and the current objects take the restored objects.
+            For i = 0 To xPerson.Length - 1
+                objPerson(i).MyPerson = xPerson(i)
+            Next
+            If Not xNowPerson Is Nothing Then xNowPerson = xPerson(xNowPerson.ID)
+            If Not xNowFamily Is Nothing Then xNowFamily = xFamily(xNowFamily.ID)
+            If Not xNowRelation Is Nothing Then xNowRelation = xRelation(xNowRelation.ID)
 
             '再度保存
             SaveFamilyTree(False)

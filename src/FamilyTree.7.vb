@@ -259,6 +259,10 @@ Partial Public Class FamilyTree
                     Exit Function
                 End If
                 NowOpenFile = SaveFilePath
+                ' The cards resolve relative picture paths against the open file.
+                For Each card As ctrlPerson In objPerson
+                    card.MyFilePath = NowOpenFile
+                Next
                 MakeFormName()
                 tabMain.TabPages(0).Text = GetFileNameFromFilePath(NowOpenFile)
             End If

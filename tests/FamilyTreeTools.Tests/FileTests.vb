@@ -6,8 +6,22 @@ Public Class FileTests
     Public Sub SaveAsThenOpenGivesTheSameTree()
         Dim f = BuildTree()
         Dim d = TempDir()
-        Dim kkz = Path.Combine(d, "tree.kkz")
+        Dim photo = Path.Combine(d, "pics", "face.png")
+        Directory.CreateDirectory(Path.GetDirectoryName(photo))
+        Using b As New Bitmap(10, 10)
+            Graphics.FromImage(b).Clear(Color.Red)
+            b.Save(photo)
+        End Using
+        Drag(Field(Of ctrlPerson())(f, "objPerson")(0).lblName, 0, 0)
+        Answer(Sub() f.btnOpenFileDialog.PerformClick(), FileName(photo))
+        Dim kkz = Path.Combine(d, "tree", "tree.kkz")
+        Directory.CreateDirectory(Path.GetDirectoryName(kkz))
         Answer(Sub() f.mnuAddSaveFamilyTree.PerformClick(), FileName(kkz), Expect("does not exist", "OK"))
+        'the photo path is now relative to the new file, and an edited card still finds the photo
+        Assert.Equal("..\pics\face.png", Field(Of clsPerson())(f, "xPerson")(0).PhotoPath)
+        f.cmbDispSize.SelectedIndex = 1
+        f.cmbDispSize.SelectedIndex = 0
+        Assert.Equal(Color.Red.ToArgb(), CType(Field(Of ctrlPerson())(f, "objPerson")(0).picFace.Image, Bitmap).GetPixel(5, 5).ToArgb())
         Assert.True(File.Exists(kkz))
         Assert.True(File.Exists(kkz & "f"))
         Assert.True(File.Exists(kkz & "r"))

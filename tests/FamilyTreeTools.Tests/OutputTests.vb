@@ -67,6 +67,12 @@ Public Class OutputTests
         Assert.True(File.Exists(Path.Combine(package, "photo", "face.png")))
         Assert.True(File.Exists(Path.Combine(package, "dist.kkz")))
         Assert.Equal(before, Field(Of clsPerson())(f, "xPerson")(0).PhotoPath)
+        'the panel and the cards work on the restored person: an edit and a save keep its path, a second package succeeds
+        Assert.Equal(before, f.txtPicPath.Text)
+        f.txtMemo.Text = "配布後"
+        f.toolSaveFamilyTree.PerformClick()
+        Assert.Contains("<PhotoPath>" & before & "<", File.ReadAllText(kkz))
+        Answer(Sub() f.mnuExportDistribution.PerformClick(), Press("OK"), Expect("配布パッケージが出力されました", "OK"))
     End Sub
 
     <Fact>

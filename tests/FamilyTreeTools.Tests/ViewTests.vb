@@ -24,7 +24,11 @@ Public Class ViewTests
         f.mnuDispRelationObject.PerformClick()
         Assert.True(Field(Of Label())(f, "objRelation")(0).Visible)
         'the grid: a line every 100 px (150 px at 150 %), none when it is off
-        Dim gridLine = Function(x As Integer) Canvas(f).GetPixel(x, 250).ToArgb() <> Canvas(f).GetPixel(x + 20, 250).ToArgb()
+        Dim gridLine = Function(x As Integer)
+                           Using bmp = Canvas(f)
+                               Return bmp.GetPixel(x, 250).ToArgb() <> bmp.GetPixel(x + 20, 250).ToArgb()
+                           End Using
+                       End Function
         Assert.False(gridLine(200))
         f.mnuDispGrid.PerformClick()
         Assert.True(f.mnuDispGrid.Checked)

@@ -153,6 +153,15 @@ Public Module AppHost
         Directory.CreateDirectory(d)
         Return d
     End Function
+    ''' <summary>Writes a red picture (its folder made when missing) and returns its path.</summary>
+    Public Function RedPicture(file As String) As String
+        Directory.CreateDirectory(Path.GetDirectoryName(file))
+        Using b As New Bitmap(10, 10)
+            Graphics.FromImage(b).Clear(Color.Red)
+            b.Save(file)
+        End Using
+        Return file
+    End Function
     ''' <summary>
     ''' Points the browser stand-in (stubs/path/xdg-open) at a fresh log; the returned function waits
     ''' for the given number of opened addresses and returns them.

@@ -53,12 +53,7 @@ Public Class OutputTests
     Public Sub DistributionPackageCopiesTheTreeAndItsPhotos()
         Dim f = BuildTree()
         Dim d = TempDir()
-        Dim photo = Path.Combine(d, "face.png")
-        Using b As New Bitmap(10, 10)
-            b.Save(photo)
-        End Using
-        Drag(Field(Of ctrlPerson())(f, "objPerson")(0).lblName, 0, 0)
-        Answer(Sub() f.btnOpenFileDialog.PerformClick(), FileName(photo))
+        GivePhoto(f, Path.Combine(d, "face.png"))
         Dim kkz = Path.Combine(d, "dist.kkz")
         Answer(Sub() f.mnuAddSaveFamilyTree.PerformClick(), FileName(kkz), Press("OK"))
         Dim before = Field(Of clsPerson())(f, "xPerson")(0).PhotoPath

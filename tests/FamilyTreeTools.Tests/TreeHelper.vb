@@ -16,6 +16,12 @@ Public Module TreeHelper
         Drag(card.picMove, x - card.MyPerson.X, y - card.MyPerson.Y)
     End Sub
 
+    ''' <summary>Gives person 0 a red photo at this path through the panel's file dialog.</summary>
+    Public Sub GivePhoto(f As FamilyTree, file As String)
+        Drag(Field(Of ctrlPerson())(f, "objPerson")(0).lblName, 0, 0)
+        Answer(Sub() f.btnOpenFileDialog.PerformClick(), FileName(RedPicture(file)))
+    End Sub
+
     ''' <summary>Sends a mouse event to a control, as the mouse would.</summary>
     Public Sub Mouse(c As Control, kind As String, x As Integer, y As Integer, Optional button As MouseButtons = MouseButtons.Left)
         c.GetType().GetMethod("On" & kind, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New MouseEventArgs(button, 1, x, y, 0)})

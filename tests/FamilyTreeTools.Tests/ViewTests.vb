@@ -55,11 +55,7 @@ Public Class ViewTests
     Public Sub BackgroundIsDrawnKeptInTheFileAndCleared()
         Dim f = BuildTree()
         Dim d = TempDir()
-        Dim png = Path.Combine(d, "back.png")
-        Using b As New Bitmap(50, 50)
-            Graphics.FromImage(b).Clear(Color.Red)
-            b.Save(png)
-        End Using
+        Dim png = RedPicture(Path.Combine(d, "back.png"))
         Answer(Sub() f.mnuAddBackGround.PerformClick(), FileName(png))
         Assert.Equal(Color.Red.ToArgb(), Canvas(f).GetPixel(30, 250).ToArgb())
 

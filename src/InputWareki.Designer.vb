@@ -69,7 +69,7 @@ Partial Class InputWareki
         '
         Me.cmbWareki.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbWareki.FormattingEnabled = True
-        Me.cmbWareki.Items.AddRange(New Object() {"明治", "大正", "昭和", "平成"})
+        Me.cmbWareki.Items.AddRange(New Object() {"明治", "大正", "昭和", "平成", "令和"})
         Me.cmbWareki.Location = New System.Drawing.Point(4, 3)
         Me.cmbWareki.Name = "cmbWareki"
         Me.cmbWareki.Size = New System.Drawing.Size(54, 20)

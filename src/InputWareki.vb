@@ -80,10 +80,10 @@ Public Class InputWareki
         Dim strGengouName As String = ""
         Try
             Dim objJapan As New System.Globalization.JapaneseCalendar
-            Dim strWareki() = New String() {"明治", "大正", "昭和", "平成"}
+            Dim strWareki() = New String() {"明治", "大正", "昭和", "平成", "令和"}
 
-            ' GetEra returns 1 for Meiji up to 4 for Heisei, hence the minus one. A later era
-            ' falls outside the array, and the caught exception leaves the name empty. The other
+            ' GetEra returns 1 for Meiji up to 5 for Reiwa, hence the minus one. A date the
+            ' calendar cannot take leaves the name empty through the caught exception. The other
             ' getters return 0 the same way.
             strGengouName = strWareki(objJapan.GetEra(SeirekiTypeDate) - 1)
         Catch ex As System.Exception

@@ -74,12 +74,14 @@ Public Class clsPerson
         End If
         '死亡していれば、死亡日までの年齢にする。死亡していないなら現在までの年齢にする。
         If Death Then
-            ' Months are counted by month boundaries crossed, so the last day of one month to the
-            ' first of the next counts as one. DeathDay is a string and must convert to a date
-            ' here.
+            ' DateDiff counts the month boundaries crossed; a month whose day is not yet reached
+            ' is taken off, so 2000/01/03 to 2020/01/02 is 239 months. DeathDay is a string and
+            ' must convert to a date here.
             lngAge = DateDiff("m", BirthDay, DeathDay)
+            If DateAdd("m", lngAge, BirthDay.Date) > CDate(DeathDay) Then lngAge -= 1
         Else
             lngAge = DateDiff("m", BirthDay, Now)
+            If DateAdd("m", lngAge, BirthDay.Date) > Today Then lngAge -= 1
         End If
         ' Example: 150 months gives 12歳6ヶ月.
         temp = CStr(lngAge \ 12) & "歳" & CStr(lngAge Mod 12) & "ヶ月"
@@ -95,8 +97,10 @@ Public Class clsPerson
         ' gives 12.
         If Death Then
             lngAge = DateDiff("m", BirthDay, DeathDay)
+            If DateAdd("m", lngAge, BirthDay.Date) > CDate(DeathDay) Then lngAge -= 1
         Else
             lngAge = DateDiff("m", BirthDay, Now)
+            If DateAdd("m", lngAge, BirthDay.Date) > Today Then lngAge -= 1
         End If
         intAge = lngAge \ 12
 

@@ -35,6 +35,15 @@ Public Class PersonTests
         Assert.Equal({"やまだ", "ヤマ", "100-0001", "東京都千代田区", "03-0000-0000", "メモ"}, {p.LastNameX, p.NickName, p.ZipCode, p.Address, p.TelNumber, CStr(p.Memo)})
         Assert.Equal(#4/1/1975#, p.BirthDay)
         Assert.True(p.Death, "death")
+        'a month of the age counts once its day is reached (to the death day 2020/01/02)
+        Answer(Sub() f.btnBirthDayWareki.PerformClick(),
+               Sub(fm)
+                   Dim w = CType(fm, InputWareki)
+                   w.cmbWareki.Text = "平成"
+                   w.txtDate.Text = "12年01月03日"
+                   w.OK_Button.PerformClick()
+               End Sub)
+        Assert.Equal("19歳11ヶ月", f.txtAge.Text)
         Assert.Equal(1, p.DispSize)
         Assert.True(Field(Of ctrlPerson())(f, "objPerson")(4).Height < 120, "height " & Field(Of ctrlPerson())(f, "objPerson")(4).Height)
 
@@ -75,6 +84,15 @@ Public Class PersonTests
         Assert.True(dialogs.All(Function(d) d.IsDisposed))
         Dim p = Field(Of clsPerson())(f, "xPerson")(1)
         Assert.Equal({#4/1/1975#, #1/2/2018#}, {p.BirthDay, CDate(p.DeathDay)})
+
+        'a 令和 date shows its era and is taken back unchanged
+        Answer(Sub() f.btnDeathDayWareki.PerformClick(), enter("令和", "02年02月30日", "02年05月01日"), Expect("正しくありません", "OK"))
+        Answer(Sub() f.btnDeathDayWareki.PerformClick(),
+               Sub(fm)
+                   Assert.Equal("令和", CType(fm, InputWareki).cmbWareki.Text)
+                   CType(fm, InputWareki).OK_Button.PerformClick()
+               End Sub)
+        Assert.Equal(#5/1/2020#, CDate(p.DeathDay))
         Assert.True(f.Visible)
     End Sub
 End Class

@@ -27,22 +27,25 @@ Partial Public Class FamilyTree
                 New XmlSerializer(GetType(clsPerson()))
             Dim fsPerson As _
                 New FileStream(temppath, FileMode.Open)
-            Dim xData() As clsPerson = _
-                DirectCast(serializerPerson.Deserialize(fsPerson), clsPerson())
+            Try
+                Dim xData() As clsPerson = _
+                    DirectCast(serializerPerson.Deserialize(fsPerson), clsPerson())
 
-            Dim nowPerson As clsPerson
-            ' Starts at -1 so the first item lands at index 0. An empty array leaves xPerson
-            ' Nothing, and the version check below then skips it.
-            Dim i As Object = -1
-            For Each nowPerson In xData
-                i += 1
-                ReDim Preserve xPerson(i)
-                xPerson(i) = nowPerson
-            Next
+                Dim nowPerson As clsPerson
+                ' Starts at -1 so the first item lands at index 0. An empty array leaves xPerson
+                ' Nothing, and the version check below then skips it.
+                Dim i As Object = -1
+                For Each nowPerson In xData
+                    i += 1
+                    ReDim Preserve xPerson(i)
+                    xPerson(i) = nowPerson
+                Next
 
-            fsPerson.Close()
+            Finally
+                fsPerson.Close()
 
-            File.Delete(temppath)
+                File.Delete(temppath)
+            End Try
         End If
 
         ' Family and relation data sit in sibling files named with a trailing "f" and "r". These
@@ -52,18 +55,21 @@ Partial Public Class FamilyTree
                 New XmlSerializer(GetType(clsFamily()))
             Dim fsFamily As _
                 New FileStream(FilePath & "f", FileMode.Open)
-            Dim xData() As clsFamily = _
-                DirectCast(serializerFamily.Deserialize(fsFamily), clsFamily())
+            Try
+                Dim xData() As clsFamily = _
+                    DirectCast(serializerFamily.Deserialize(fsFamily), clsFamily())
 
-            Dim nowFamily As clsFamily
-            Dim i As Object = -1
-            For Each nowFamily In xData
-                i += 1
-                ReDim Preserve xFamily(i)
-                xFamily(i) = nowFamily
-            Next
+                Dim nowFamily As clsFamily
+                Dim i As Object = -1
+                For Each nowFamily In xData
+                    i += 1
+                    ReDim Preserve xFamily(i)
+                    xFamily(i) = nowFamily
+                Next
 
-            fsFamily.Close()
+            Finally
+                fsFamily.Close()
+            End Try
         End If
 
         If Dir(FilePath & "r") <> "" Then
@@ -71,18 +77,21 @@ Partial Public Class FamilyTree
                 New XmlSerializer(GetType(clsRelation()))
             Dim fsRelation As _
                 New FileStream(FilePath & "r", FileMode.Open)
-            Dim xData() As clsRelation = _
-                DirectCast(serializerRelation.Deserialize(fsRelation), clsRelation())
+            Try
+                Dim xData() As clsRelation = _
+                    DirectCast(serializerRelation.Deserialize(fsRelation), clsRelation())
 
-            Dim nowRelation As clsRelation
-            Dim i As Object = -1
-            For Each nowRelation In xData
-                i += 1
-                ReDim Preserve xRelation(i)
-                xRelation(i) = nowRelation
-            Next
+                Dim nowRelation As clsRelation
+                Dim i As Object = -1
+                For Each nowRelation In xData
+                    i += 1
+                    ReDim Preserve xRelation(i)
+                    xRelation(i) = nowRelation
+                Next
 
-            fsRelation.Close()
+            Finally
+                fsRelation.Close()
+            End Try
         End If
 
         Dim bVersionUpOK As Boolean = False
@@ -194,6 +203,9 @@ Partial Public Class FamilyTree
                 New FileStream(FilePath & "f", FileMode.Create)
             serializerFamily.Serialize(fsFamily, xFamily)
             fsFamily.Close()
+        Else
+            ' A family file left from an earlier save would bring its families back on open.
+            File.Delete(FilePath & "f")
         End If
 
         If Not xRelation Is Nothing Then
@@ -208,6 +220,8 @@ Partial Public Class FamilyTree
                 New FileStream(FilePath & "r", FileMode.Create)
             serializerRelation.Serialize(fsRelation, xRelation)
             fsRelation.Close()
+        Else
+            File.Delete(FilePath & "r")
         End If
     End Sub
 

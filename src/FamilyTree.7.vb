@@ -231,6 +231,7 @@ Partial Public Class FamilyTree
         If fileOpen.ShowDialog = Windows.Forms.DialogResult.OK Then
             GetFamilyTreeFilePath = fileOpen.FileName
         End If
+        fileOpen.Dispose()
     End Function
 
     '家系図の保存
@@ -277,11 +278,14 @@ Partial Public Class FamilyTree
                 AdjustmentChangeFrame(True)
             End If
 
-            ' The drawing ratio is removed before the write and reapplied with fDrawPer after it.
-            ' Keep this pair around WriteFamilyTreeXml.
+            ' The drawing ratio is removed before the write and reapplied with fDrawPer after it,
+            ' also when the write fails. Keep this pair around WriteFamilyTreeXml.
             ClearDrawPerData()
-            WriteFamilyTreeXml(SaveFilePath)
-            UpdateDrawPerData(fDrawPer, fDrawPer)
+            Try
+                WriteFamilyTreeXml(SaveFilePath)
+            Finally
+                UpdateDrawPerData(fDrawPer, fDrawPer)
+            End Try
             ' The saved-state copy is refreshed only after a successful write.
             DeepCopyFamilyTree()
 

@@ -34,12 +34,18 @@ Public Class clsFamily
 
     Public Function DeepCopy() As clsFamily
         Dim _clsFamily As clsFamily = CType(Me.Clone(), clsFamily)
+        ' The colours, font and pen are copied too, so a change to the copy leaves this family as
+        ' it is.
+        _clsFamily.BackClor = BackClor.DeepCopy
+        _clsFamily.ForeClor = ForeClor.DeepCopy
+        _clsFamily.Font = Font.DeepCopy
+        _clsFamily.FramePen = FramePen.DeepCopy
         Return _clsFamily
     End Function
 
     ''' <summary>
     ''' MemberwiseClone copies field values only, so the copy shares the original's clsRGB,
-    ''' clsFont and clsPen objects. A change made through either one shows in both.
+    ''' clsFont and clsPen objects; DeepCopy then gives the copy its own.
     ''' </summary>
     Private Function Clone() As Object Implements System.ICloneable.Clone
         Return Me.MemberwiseClone()

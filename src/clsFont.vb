@@ -7,4 +7,8 @@ Public Class clsFont
     Public Bold As Boolean
     Public Italic As Boolean
     Public Underline As Boolean
+
+    Public Function DeepCopy() As clsFont
+        Return CType(Me.MemberwiseClone(), clsFont)
+    End Function
 End Class

@@ -5,4 +5,8 @@ Public Class clsRGB
     Public R As Integer
     Public G As Integer
     Public B As Integer
+
+    Public Function DeepCopy() As clsRGB
+        Return CType(Me.MemberwiseClone(), clsRGB)
+    End Function
 End Class

@@ -1,5 +1,5 @@
 ''' <summary>
-''' DeepCopy copies one level only: BackClor, ForeClor, Font and Pen stay shared with the copy.
+''' DeepCopy gives the copy its own BackClor, ForeClor, Font and Pen.
 ''' </summary>
 Public Class clsRelation
     Implements ICloneable
@@ -30,6 +30,10 @@ Public Class clsRelation
 
     Public Function DeepCopy() As clsRelation
         Dim Copy As clsRelation = Me.Clone
+        Copy.BackClor = BackClor.DeepCopy
+        Copy.ForeClor = ForeClor.DeepCopy
+        Copy.Font = Font.DeepCopy
+        Copy.Pen = Pen.DeepCopy
         Return Copy
     End Function
 

@@ -226,6 +226,9 @@ Public Class ctrlPerson
         If xPerson.PhotoPath <> "" And Dir(ChangeEffectivePath(MyFilePath, xPerson.PhotoPath)) <> "" Then      '写真がある場合
             'データファイルのパスを渡し、画像を返す。
             picFace.Image = ChangeEffectiveImage(MyFilePath, xPerson.PhotoPath)
+        Else
+            ' No photo, or one that is no longer there: the previous picture is not kept.
+            picFace.Image = Nothing
         End If
 
         '死亡なら故

@@ -36,6 +36,12 @@ Public Class FileTests
         Next
         Assert.Equal("0", Field(Of clsRelation())(f, "xRelation")(0).ArrowIDs1)
         Assert.Equal("tree.kkz", f.tabMain.TabPages(0).Text)
+
+        'a card whose photo file is gone shows no photo after an edit
+        File.Delete(Path.Combine(d, "pics", "face.png"))
+        Drag(Field(Of ctrlPerson())(f, "objPerson")(0).lblName, 0, 0)
+        f.txtFirstName.Text = "写真なし"
+        Assert.Null(Field(Of ctrlPerson())(f, "objPerson")(0).picFace.Image)
     End Sub
     <Fact>
     Public Sub NewTreeAsksToSaveChangesAndSaveOverwritesTheOpenFile()
@@ -53,6 +59,20 @@ Public Class FileTests
         f.txtFirstName.Text = "改名"
         Answer(Sub() f.toolSaveFamilyTree.PerformClick())
         Assert.Contains("改名", File.ReadAllText(kkz))
+
+        'the saved state holds its own family pen, so a change to the pen counts as a change
+        Drag(Field(Of Label())(f, "objFamily")(0), 0, 0)
+        f.cmbFamilyPenDashStyle.SelectedIndex = (f.cmbFamilyPenDashStyle.SelectedIndex + 1) Mod f.cmbFamilyPenDashStyle.Items.Count
+        Answer(Sub() f.toolNewFamilyTree.PerformClick(), Expect("家系図が変更されています", "Cancel"))
+
+        'a tree without families or relations saved over the file brings none of the old ones back
+        NewTree()
+        AddPerson(f, "一人", 40, 40)
+        Answer(Sub() f.toolSaveFamilyTree.PerformClick(), FileName(kkz), Expect("already exists", "OK"))
+        NewTree()
+        Answer(Sub() f.toolOpenFamilyTree.PerformClick(), FileName(kkz))
+        Assert.Null(Field(Of clsFamily())(f, "xFamily"))
+        Assert.Null(Field(Of clsRelation())(f, "xRelation"))
     End Sub
 
     <Fact>

@@ -492,6 +492,7 @@ Partial Public Class FamilyTree
         Dim sFamilyPicFile As String
         Dim sEventPhotoFile As String
         Dim sRelationPicFile As String
+        Dim xPackageFiles As New Dictionary(Of String, String)
 
         ' An empty person array stops the export before anything is touched, even if families or
         ' relations exist.
@@ -587,10 +588,10 @@ Partial Public Class FamilyTree
             If System.IO.Directory.Exists(sDestinationPath) = False Then System.IO.Directory.CreateDirectory(sDestinationPath)
             If System.IO.Directory.Exists(sDestinationPath & "\photo") = False Then System.IO.Directory.CreateDirectory(sDestinationPath & "\photo")
 
-            ' All images go into one photo folder keyed only by file name, with overwrite on. Two
-            ' images with the same name end up as one file.
+            ' All images go into one photo folder, with overwrite on. A second image with a name
+            ' already taken in this package gets a numbered name, so it does not replace the first.
             If sBackGroundPic <> "" Then
-                sBGFile = GetFileNameFromFilePath(sBackGroundPic)
+                sBGFile = GetPackageFileName(ChangeEffectivePath(NowOpenFile, sBackGroundPic), xPackageFiles)
                 System.IO.File.Copy(ChangeEffectivePath(NowOpenFile, sBackGroundPic), sDestinationPath & "\photo\" & sBGFile, True)
                 sBackGroundPic = "(RelativePath)\photo\" & sBGFile
             End If
@@ -598,7 +599,7 @@ Partial Public Class FamilyTree
             If IsNothing(xPerson) = False Then
                 For Each obj As clsPerson In xPerson
                     If obj.PhotoPath <> "" Then
-                        sPhotoFile = GetFileNameFromFilePath(obj.PhotoPath)
+                        sPhotoFile = GetPackageFileName(ChangeEffectivePath(NowOpenFile, obj.PhotoPath), xPackageFiles)
                         System.IO.File.Copy(ChangeEffectivePath(NowOpenFile, obj.PhotoPath), sDestinationPath & "\photo\" & sPhotoFile, True)
                         obj.PhotoPath = "(RelativePath)\photo\" & sPhotoFile
                     End If
@@ -606,7 +607,7 @@ Partial Public Class FamilyTree
                     If IsNothing(obj.EventInfo) = False Then
                         For Each Event_Renamed As clsEventInfo In obj.EventInfo
                             If Event_Renamed.PhotoPath <> "" Then
-                                sEventPhotoFile = GetFileNameFromFilePath(Event_Renamed.PhotoPath)
+                                sEventPhotoFile = GetPackageFileName(ChangeEffectivePath(NowOpenFile, Event_Renamed.PhotoPath), xPackageFiles)
                                 System.IO.File.Copy(ChangeEffectivePath(NowOpenFile, Event_Renamed.PhotoPath), sDestinationPath & "\photo\" & sEventPhotoFile, True)
                                 Event_Renamed.PhotoPath = "(RelativePath)\photo\" & sEventPhotoFile
                             End If
@@ -617,7 +618,7 @@ Partial Public Class FamilyTree
             If IsNothing(xFamily) = False Then
                 For Each obj As clsFamily In xFamily
                     If obj.PicturePath <> "" Then
-                        sFamilyPicFile = GetFileNameFromFilePath(obj.PicturePath)
+                        sFamilyPicFile = GetPackageFileName(ChangeEffectivePath(NowOpenFile, obj.PicturePath), xPackageFiles)
                         System.IO.File.Copy(ChangeEffectivePath(NowOpenFile, obj.PicturePath), sDestinationPath & "\photo\" & sFamilyPicFile, True)
 
                         obj.PicturePath = "(RelativePath)\photo\" & sFamilyPicFile
@@ -627,7 +628,7 @@ Partial Public Class FamilyTree
             If IsNothing(xRelation) = False Then
                 For Each obj As clsRelation In xRelation
                     If obj.PicturePath <> "" Then
-                        sRelationPicFile = GetFileNameFromFilePath(obj.PicturePath)
+                        sRelationPicFile = GetPackageFileName(ChangeEffectivePath(NowOpenFile, obj.PicturePath), xPackageFiles)
                         System.IO.File.Copy(ChangeEffectivePath(NowOpenFile, obj.PicturePath), sDestinationPath & "\photo\" & sRelationPicFile, True)
 
                         obj.PicturePath = "(RelativePath)\photo\" & sRelationPicFile
@@ -801,6 +802,22 @@ Partial Public Class FamilyTree
 
         OpenWithShell(CONST_PERSON_LIST_HTML)
     End Sub
+
+    ''' <summary>
+    ''' The name a picture takes in the package's photo folder. The same file keeps one name; another
+    ''' file whose name is taken gets a number in front, such as "2_face.png".
+    ''' </summary>
+    Private Function GetPackageFileName(ByVal sSourcePath As String, ByVal xPackageFiles As Dictionary(Of String, String)) As String
+        Dim sName As String = GetFileNameFromFilePath(sSourcePath)
+        Dim nNo As Integer = 1
+        If xPackageFiles.ContainsKey(sSourcePath) Then Return xPackageFiles(sSourcePath)
+        Do While xPackageFiles.Values.Contains(sName, StringComparer.OrdinalIgnoreCase)
+            nNo += 1
+            sName = nNo & "_" & GetFileNameFromFilePath(sSourcePath)
+        Loop
+        xPackageFiles.Add(sSourcePath, sName)
+        Return sName
+    End Function
 
     Private Sub MultiSelectAll()
         MultiSelectAllPerson()

@@ -391,7 +391,7 @@ Partial Public Class FamilyTree
             If PrevInstance() = True Then Exit Sub
 
             If Directory.Exists(CONST_BUCKUP_DIR) Then
-                Dim NowDatetime As String = Format(Now, "yyyyMMddhhmmss")
+                Dim NowDatetime As String = Format(Now, "yyyyMMddHHmmss")
 
                 If Directory.Exists(CONST_ERR_BUCKUP_DIR) = False Then
                     Directory.CreateDirectory(CONST_ERR_BUCKUP_DIR)
@@ -509,8 +509,13 @@ Partial Public Class FamilyTree
 
             Dim fs As New FileStream(CONST_SETTING_FILE, FileMode.Open)
 
-            xSetting = xs.Deserialize(fs)
-            fs.Close()
+            ' A file that does not read as settings keeps the defaults set above.
+            Try
+                xSetting = xs.Deserialize(fs)
+            Catch ex As InvalidOperationException
+            Finally
+                fs.Close()
+            End Try
         End If
 
         ' Settings files from older builds come back with new fields empty or Nothing, so they are
@@ -640,8 +645,8 @@ Partial Public Class FamilyTree
         End If
 
         If Me.mnuDispInfo.Checked = flg Then
-            If Me.Width > 430 Then
-                ' The info panel keeps 440 pixels. Widths of 430 or less leave the splitter where
+            If Me.Width > 440 Then
+                ' The info panel keeps 440 pixels. Widths of 440 or less leave the splitter where
                 ' it is.
                 Me.spliter.SplitterDistance = Me.Width - 440
             End If

@@ -132,9 +132,9 @@ Public Class SettingForm
             file = GetFileNameFromFilePath(file)
             Me.cmbParson_Frame.Items.Add(file)
         Next
-        ' This method runs again after most edits. When the person tab is showing, reselecting the
-        ' frame raises cmbParson_Frame_SelectedIndexChanged, which resets the border and float
-        ' flags from the frame name.
+        ' This method runs again after most edits. Reselecting the frame raises
+        ' cmbParson_Frame_SelectedIndexChanged, which leaves the border and float flags alone
+        ' because the frame is the same.
         If cmbParson_Frame.Items.Count > 0 Then
             cmbParson_Frame.Text = MySetting.Parson_Frame
         End If
@@ -321,6 +321,7 @@ Public Class SettingForm
                 Else
                     OverLoadDrawLine(g, o.Pen, o.PointX, o.PointY, o.ToPointX, o.ToPointY)
                 End If
+                o.Pen.Dispose()
             Next
         End If
         g.Dispose()
@@ -743,11 +744,11 @@ Public Class SettingForm
 
     '   選択した枠を指定する処理
     Private Sub cmbParson_Frame_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbParson_Frame.SelectedIndexChanged
-        If cmbParson_Frame.Visible = True Then
+        If cmbParson_Frame.Visible = True AndAlso cmbParson_Frame.Text <> MySetting.Parson_Frame Then
             MySetting.Parson_Frame = cmbParson_Frame.Text
-            ' Choosing the default frame turns both no-border flags off. Any other frame turns
-            ' them on and turns float off. The checkboxes that show these flags are not updated
-            ' here.
+            ' Only choosing another frame sets the flags: the default frame turns both no-border
+            ' flags off, any other frame turns them on and turns float off. The checkboxes that
+            ' show these flags are not updated here.
             If MySetting.Parson_Frame = MySetting.DefalutFrameFileName Then
                 MySetting.Person_PersonNonWakuExp = False
                 MySetting.Person_NonWakuExp = False

@@ -53,6 +53,13 @@ Public Class OutputTests
     Public Sub DistributionPackageCopiesTheTreeAndItsPhotos()
         Dim f = BuildTree()
         Dim d = TempDir()
+        'person 1 has a picture of the same name as person 0's, in another folder
+        Dim other = Path.Combine(TempDir(), "face.png")
+        Using b As New Bitmap(20, 10)
+            b.Save(other)
+        End Using
+        Drag(Field(Of ctrlPerson())(f, "objPerson")(1).lblName, 0, 0)
+        Answer(Sub() f.btnOpenFileDialog.PerformClick(), FileName(other))
         GivePhoto(f, Path.Combine(d, "face.png"))
         Dim kkz = Path.Combine(d, "dist.kkz")
         Answer(Sub() f.mnuAddSaveFamilyTree.PerformClick(), FileName(kkz), Press("OK"))
@@ -60,6 +67,7 @@ Public Class OutputTests
         Answer(Sub() f.mnuExportDistribution.PerformClick(), Press("OK"), Expect("配布パッケージが出力されました", "OK"))
         Dim package = Directory.GetDirectories(d).Single()
         Assert.True(File.Exists(Path.Combine(package, "photo", "face.png")))
+        Assert.Equal(New Bitmap(other).Size, New Bitmap(Path.Combine(package, "photo", "2_face.png")).Size)
         Assert.True(File.Exists(Path.Combine(package, "dist.kkz")))
         Assert.Equal(before, Field(Of clsPerson())(f, "xPerson")(0).PhotoPath)
         'the panel and the cards work on the restored person: an edit and a save keep its path, a second package succeeds
@@ -103,6 +111,22 @@ Public Class OutputTests
                    CType(fm, SettingForm).chkBase_DrawFloat.Checked = True
                    CType(fm, SettingForm).OK_Button.PerformClick()
                End Sub)
+
+        'on the person tab a no-border choice stays when a pen is changed after it
+        Answer(Sub() f.mnuSetting.PerformClick(),
+               Sub(fm)
+                   Dim s = CType(fm, SettingForm)
+                   s.tabMain.SelectedTab = s.TabPerson
+                   s.chkPerson_PersonNonWaku.Checked = True
+                   s.nudPerson_SpousePenBold.Value += 1
+                   Assert.True(s.MySetting.Person_PersonNonWakuExp)
+                   Assert.Equal(s.MySetting.DefalutFrameFileName, s.MySetting.Parson_Frame)
+                   s.Cancel_Button.PerformClick()
+               End Sub)
+        'a settings file that does not read gives the defaults, and is written again
+        File.WriteAllText(Path.Combine(Application.StartupPath, "FamilyTreeSetting.xml"), "<clsSetting><壊れた")
+        Answer(Sub() f.mnuSetting.PerformClick(), Sub(fm) CType(fm, SettingForm).Cancel_Button.PerformClick())
+        Assert.Contains("<Base_DrawFloat>true</Base_DrawFloat>", File.ReadAllText(Path.Combine(Application.StartupPath, "FamilyTreeSetting.xml")))
     End Sub
 
     <Fact>

@@ -31,7 +31,8 @@ Public Class PersonHTML
             Next
         End If
 
-        OutputHtmlFormat = cmbOutFormat.SelectedItem.ToString
+        ' With no template to choose, the name stays "" and the caller takes its default.
+        OutputHtmlFormat = CStr(cmbOutFormat.SelectedItem)
 
         Me.DialogResult = DialogResult.OK
         Me.Close()

@@ -14,12 +14,13 @@ Public Class clsHTML
         Dim Web As New WebClient
         Dim Html As String = ""
         Try
-            ' Any download error leaves Html as "". When GetCode returns Nothing, GetString
-            ' raises, the Catch swallows it, and "" is returned as well.
+            ' Any download error leaves Html as "". When GetCode finds no winner, such as for
+            ' plain ASCII, the bytes are read as UTF-8, which reads ASCII unchanged.
             Dim ByteData As Byte() = Web.DownloadData(URL)
             Dim Cd As Encoding
             If Encd Is Nothing Then
                 Cd = GetCode(ByteData)
+                If Cd Is Nothing Then Cd = Encoding.UTF8
             Else
                 Cd = Encd
             End If

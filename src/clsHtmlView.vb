@@ -162,10 +162,12 @@ Public Class clsHtmlView
 
                         ' Adds blank event entries until the counter reaches a multiple of the
                         ' variant count. From a counter of 1 with 3 variants, index 2 gets one
-                        ' blank entry and index 3 ends the loop without being written.
+                        ' blank entry; index 3 ends the loop, and the counter goes back to 2 so
+                        ' that the next person's first event takes variant 0.
                         Do While True
                             lngMainLoopEvent += 1
                             If lngMainLoopEvent Mod strEventTemp.Length = 0 Then
+                                lngMainLoopEvent -= 1
                                 Exit Do
                             End If
                             strTemp = strEventTemp(lngMainLoopEvent Mod strEventTemp.Length)

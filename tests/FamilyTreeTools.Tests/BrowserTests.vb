@@ -27,6 +27,28 @@ Public Class BrowserTests
         Assert.Contains("結婚", html)
         Assert.Contains("0歳", html)
         Assert.DoesNotContain("次郎", html)
+
+        'with no template to choose OK still makes the page; a template's two event rows start over for each person
+        Drag(Field(Of ctrlPerson())(f, "objPerson")(1).lblName, 0, 0)
+        Answer(Sub() f.btnEvent.PerformClick(),
+               Sub(fm)
+                   EventTests.AddEvent("出産", #6/6/2001#)(fm)
+                   CType(fm, EventEdit).OK_Button.PerformClick()
+               End Sub)
+        Dim formats = TempDir()
+        CONST_PERSONFORMAT_DIR = formats
+        Try
+            Answer(Sub() f.mnuPersonHTML.PerformClick(), Sub(fm) CType(fm, PersonHTML).OK_Button.PerformClick(), Expect("フォーマットの取得に失敗", "OK"))
+            opened(2)
+            File.WriteAllText(Path.Combine(formats, "two.personformat"), String.Join(vbCrLf, {"2 event rows", ">>>>main>>>>", "%%person_loop%%", "<<<<main<<<<", ">>>>person_loop>>>>", "%%person_name%%:%%event_loop%%", "<<<<person_loop<<<<", ">>>>event_loop>>>>", "A%%event_name%%", "<!-- NextEvent --!>", "B%%event_name%%", "<<<<event_loop<<<<"}))
+            Answer(Sub() f.mnuPersonHTML.PerformClick(), Sub(fm) CType(fm, PersonHTML).OK_Button.PerformClick())
+            opened(3)
+        Finally
+            CONST_PERSONFORMAT_DIR = "personformat"
+        End Try
+        html = Net.WebUtility.HtmlDecode(File.ReadAllText("outputPersonList.html")).Replace(vbCrLf, "")
+        Assert.Contains("山田 太郎:A結婚B", html)
+        Assert.Contains("山田 花子:A出産B", html)
     End Sub
 
     <Fact>
@@ -72,6 +94,7 @@ Public Class BrowserTests
         Assert.Contains("q=%E6%9D%B1%E4%BA%AC%E9%83%BD+%E5%8D%83%E4%BB%A3%E7%94%B0%E5%8C%BA&", urls(0))
         Assert.EndsWith("help.html", urls(1))
 
+
         'a relation that links to a page opens it on a double-click
         Dim label = Field(Of Label())(f, "objRelation")(0)
         Drag(label, 0, 0)
@@ -79,5 +102,13 @@ Public Class BrowserTests
         f.txtRelationApp.Text = "http://localhost/family page"
         label.GetType().GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(label, {EventArgs.Empty})
         Assert.Equal("http://localhost/family page", opened(3)(2))
+
+        'the news text is kept when it is plain ASCII
+        Dim news = Path.Combine(TempDir(), "PR.txt")
+        File.WriteAllText(news, "<p>news</p>")
+        CONST_GET_PR_URL = New Uri(news).AbsoluteUri
+        f.webPR.Visible = True
+        f.mnuHelpOnline.PerformClick()
+        Assert.Equal("<p>news</p>", File.ReadAllText(CONST_PRODUCT_PR_URL))
     End Sub
 End Class

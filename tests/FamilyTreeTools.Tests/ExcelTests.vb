@@ -28,12 +28,12 @@ Public Class ExcelTests
         Dim xls = Path.Combine(TempDir(), "persons.xls")
         Dim book As New HSSFWorkbook()
         Dim sheet = book.CreateSheet("個人情報")
-        Dim rows = {New String() {"姓", "名", "生年月日", "性別"},
-                    New String() {"佐藤", "一子", "1980/02/03", "女"},
-                    New String() {"佐藤", "二郎", "1982/04/05", "男"}}
+        Dim rows = {New String() {"姓", "名", "生年月日", "性別", "死亡年月日"},
+                    New String() {"佐藤", "一子", "1980/02/03", "女", "不明"},
+                    New String() {"佐藤", "二郎", "1982/04/05", "男", "2001/02/03"}}
         For r = 0 To 2
             Dim row = sheet.CreateRow(r)
-            For c = 0 To 3
+            For c = 0 To 4
                 row.CreateCell(c).SetCellValue(rows(r)(c))
             Next
         Next
@@ -49,5 +49,8 @@ Public Class ExcelTests
         Assert.Equal({"佐藤 一子", "佐藤 二郎"}, persons.Skip(4).Select(Function(p) p.LastName & " " & p.FirstName))
         Assert.Equal({#2/3/1980#, #4/5/1982#}, persons.Skip(4).Select(Function(p) p.BirthDay))
         Assert.Equal({2, 1}, persons.Skip(4).Select(Function(p) p.Sex))
+        'a death cell that is not a date leaves the person alive
+        Assert.Equal({False, True}, persons.Skip(4).Select(Function(p) p.Death))
+        Assert.Equal("2001/02/03", persons(5).DeathDay)
     End Sub
 End Class

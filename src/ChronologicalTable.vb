@@ -183,7 +183,9 @@ Public Class ChronologicalTable
         ' Pending repaints of the added and removed labels run first. The scale is drawn straight
         ' onto the control, and a later repaint would erase it.
         Application.DoEvents()
-        Call DrowMemori(picCT.CreateGraphics)
+        Dim g As Graphics = picCT.CreateGraphics
+        Call DrowMemori(g)
+        g.Dispose()
 
     End Sub
     ''' <summary>
@@ -464,7 +466,9 @@ Public Class ChronologicalTable
         ' The scale lives only on the control surface and vanishes on any repaint, so it is
         ' redrawn here. This only happens when the cursor or the picture box has moved since the
         ' last 500 ms tick.
-        Call DrowMemori(picCT.CreateGraphics)
+        Dim g As Graphics = picCT.CreateGraphics
+        Call DrowMemori(g)
+        g.Dispose()
 
     End Sub
     ''' <summary>
@@ -546,6 +550,7 @@ Public Class ChronologicalTable
             nYearDx = nYearDx * nYearNum
 
         End With
+        pn_aa.Dispose()
     End Sub
     ''' <summary>
     ''' 閉じる
@@ -767,9 +772,11 @@ Public Class ChronologicalTable
                     c = .BackColor
                     bSolidBrush = New SolidBrush(Color.FromArgb(255, c.R, c.G, c.B))
                     g.FillRectangle(bSolidBrush, .Left, .Top, .Width, .Height)
+                    bSolidBrush.Dispose()
                     c = .ForeColor
                     bSolidBrush = New SolidBrush(Color.FromArgb(255, c.R, c.G, c.B))
                     g.DrawString(.Text, .Font, bSolidBrush, .Left + 1, .Top + 1)
+                    bSolidBrush.Dispose()
                 End With
             Next
         End If
@@ -780,12 +787,14 @@ Public Class ChronologicalTable
                     c = .BackColor
                     bSolidBrush = New SolidBrush(Color.FromArgb(255, c.R, c.G, c.B))
                     g.FillRectangle(bSolidBrush, .Left, .Top, .Width, .Height)
+                    bSolidBrush.Dispose()
                     ' This matches the screen, where the "不明" label has no border.
                     If .Text <> "不明" Then g.DrawRectangle(Pens.Black, .Left, .Top, .Width, .Height)
 
                     c = .ForeColor
                     bSolidBrush = New SolidBrush(Color.FromArgb(255, c.R, c.G, c.B))
                     g.DrawString(.Text, .Font, bSolidBrush, .Left + 1, .Top + 1)
+                    bSolidBrush.Dispose()
                 End With
             Next
         End If

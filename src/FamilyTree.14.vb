@@ -497,22 +497,25 @@ Partial Public Class FamilyTree
             ' The format comes from the text after the last dot of the chosen name, and only the
             ' listed spellings match. Anything else, such as "pNg", "tif" or a name with no dot,
             ' is saved as JPEG.
-            Select Case Strs2(Strs2.Length - 1)
-                Case "jpg", "Jpg", "JPG", "jpeg", "Jpeg", "JPEG"
-                    fImage.Save(SavePath, System.Drawing.Imaging.ImageFormat.Jpeg)
-                Case "gif", "Gif", "GIF"
-                    fImage.Save(SavePath, System.Drawing.Imaging.ImageFormat.Gif)
-                Case "bmp", "Bmp", "BMP"
-                    fImage.Save(SavePath, System.Drawing.Imaging.ImageFormat.Bmp)
-                Case "png", "Png", "PNG"
-                    fImage.Save(SavePath, System.Drawing.Imaging.ImageFormat.Png)
-                Case Else
-                    fImage.Save(SavePath, System.Drawing.Imaging.ImageFormat.Jpeg)
-            End Select
+            ' The bitmap and its graphics are freed also when the save fails.
+            Try
+                Select Case Strs2(Strs2.Length - 1)
+                    Case "jpg", "Jpg", "JPG", "jpeg", "Jpeg", "JPEG"
+                        fImage.Save(SavePath, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    Case "gif", "Gif", "GIF"
+                        fImage.Save(SavePath, System.Drawing.Imaging.ImageFormat.Gif)
+                    Case "bmp", "Bmp", "BMP"
+                        fImage.Save(SavePath, System.Drawing.Imaging.ImageFormat.Bmp)
+                    Case "png", "Png", "PNG"
+                        fImage.Save(SavePath, System.Drawing.Imaging.ImageFormat.Png)
+                    Case Else
+                        fImage.Save(SavePath, System.Drawing.Imaging.ImageFormat.Jpeg)
+                End Select
+            Finally
+                g.Dispose()
 
-            g.Dispose()
-
-            fImage.Dispose()
+                fImage.Dispose()
+            End Try
             '-------------------------------------------------------------------------------------
 
             MsgBox("家系図がエクスポートされました。" & vbCrLf & vbCrLf & SavePath, MsgBoxStyle.Information, "家系図のエクスポート")

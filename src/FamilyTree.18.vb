@@ -113,6 +113,7 @@ Partial Public Class FamilyTree
                 ' background.
                 AdjustmentChangeFrame(False)
             End If
+            dlgOpenImageFile.Dispose()
 
         Catch ex As Exception
             MsgBox("ファイルが開けませんでした。" & vbCrLf & _
@@ -467,6 +468,7 @@ EndRoutine:
             ' Everything past the frame is painted gray with 100 pixels of extra overlap.
             g.FillRectangle(brush, CSng(nMaxX), 0.0F, CSng(picMain.Width - nMaxX + 100L), CSng(picMain.Height + 100))
             g.FillRectangle(brush, 0.0F, CSng(nMaxY), CSng(picMain.Width + 100), CSng(picMain.Height - nMaxY + 100L))
+            brush.Dispose()
 
             xBackColor = Nothing
 

@@ -583,7 +583,7 @@ Partial Public Class FamilyTree
                 If sString(0) = "" Then
                     If xSetting.Base_AutoSpouse Then
                         If .SpouseID > -1 AndAlso xPerson(.SpouseID).SpouseID = .ID Then
-                            OldSpouseID = xPerson(.SpouseID).SpouseID
+                            OldSpouseID = .SpouseID
                             xPerson(.SpouseID).SpouseID = -1
                         End If
                     End If
@@ -594,7 +594,7 @@ Partial Public Class FamilyTree
                     ' the partner's SpouseID, so the link exists on both sides.
                     If xSetting.Base_AutoSpouse Then
                         xPerson(.SpouseID).SpouseID = .ID
-                        OldSpouseID = xPerson(.SpouseID).SpouseID
+                        OldSpouseID = .SpouseID
                     End If
                 End If
             End If

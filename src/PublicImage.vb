@@ -18,9 +18,10 @@ Public Class PublicImage
         ' empty.
         Try
             '画像の読み込み
-            Dim FS As New System.IO.FileStream(Me.sFilePath, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+            ' The file is read whole and closed at once; the image keeps the memory stream it
+            ' needs for later frames for as long as it lives.
+            Dim FS As New System.IO.MemoryStream(System.IO.File.ReadAllBytes(Me.sFilePath))
             Me.picImage.Image = System.Drawing.Image.FromStream(FS)
-            FS.Close()
         Catch ex As Exception
 
         End Try

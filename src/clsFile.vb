@@ -83,8 +83,8 @@ Public Class clsFile
         Dim baseUri As New Uri(BaseDirectory)
         Dim absUri As New Uri(baseUri, LocalPath)
         ' MakeRelativeUri escapes characters such as spaces ("a b.jpg" becomes "a%20b.jpg").
-        ' UrlDecode turns them back before "/" is changed to "\".
-        _relativePath = System.Web.HttpUtility.UrlDecode(baseUri.MakeRelativeUri(absUri).ToString())
+        ' UnescapeDataString turns them back, leaving a "+" as it is, before "/" is changed to "\".
+        _relativePath = Uri.UnescapeDataString(baseUri.MakeRelativeUri(absUri).ToString())
         _relativePath = Replace(_relativePath, "/", "\")
 
         GetRelativePath = _relativePath

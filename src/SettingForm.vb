@@ -112,6 +112,8 @@ Public Class SettingForm
         ReDrawFamilyTreeLine()
 
         txtPicPath.Text = MySetting.Person_DefPicPath
+        ' The picture of the last reload is freed once the box has its new one.
+        Dim OldPicture As Image = Me.picFace.Image
         If Dir(txtPicPath.Text) <> "" Then
             ' Read through a stream, so that a "\" path also opens under Mono; a file that is not an
             ' image throws as FromFile did.
@@ -119,6 +121,7 @@ Public Class SettingForm
         Else
             Me.picFace.Image = Nothing
         End If
+        If OldPicture IsNot Nothing Then OldPicture.Dispose()
         cmbDispSize.SelectedIndex = MySetting.Person_DefDispSize
 
         '//// 枠のコントロール設定

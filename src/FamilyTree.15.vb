@@ -163,9 +163,9 @@ Partial Public Class FamilyTree
                     xPerson(nID).UnknownBirthDay = True
                 End If
                 xPerson(nID).Death = False
-                ' An empty Excel cell gives an empty string through CStr, so a blank cell leaves the
-                ' person alive, and so does a cell that is not a date, such as a note.
-                If CStr(xlsPersonSheet.Range(strColumn_DeathDay & nRow).Value) <> "" AndAlso IsDate(xlsPersonSheet.Range(strColumn_DeathDay & nRow).Value) Then
+                ' A blank cell leaves the person alive, and so does a cell that is not a date, such as
+                ' a note.
+                If IsDate(xlsPersonSheet.Range(strColumn_DeathDay & nRow).Value) Then
                     ' The result is stored as text in yyyy/MM/dd form.
                     xPerson(nID).DeathDay = Format(CDate(xlsPersonSheet.Range(strColumn_DeathDay & nRow).Value), "yyyy/MM/dd")
                     xPerson(nID).Death = True

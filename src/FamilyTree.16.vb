@@ -808,12 +808,13 @@ Partial Public Class FamilyTree
     ''' file whose name is taken gets a number in front, such as "2_face.png".
     ''' </summary>
     Private Function GetPackageFileName(ByVal sSourcePath As String, ByVal xPackageFiles As Dictionary(Of String, String)) As String
-        Dim sName As String = GetFileNameFromFilePath(sSourcePath)
-        Dim nNo As Integer = 1
         If xPackageFiles.ContainsKey(sSourcePath) Then Return xPackageFiles(sSourcePath)
+        Dim sFileName As String = GetFileNameFromFilePath(sSourcePath)
+        Dim sName As String = sFileName
+        Dim nNo As Integer = 1
         Do While xPackageFiles.Values.Contains(sName, StringComparer.OrdinalIgnoreCase)
             nNo += 1
-            sName = nNo & "_" & GetFileNameFromFilePath(sSourcePath)
+            sName = nNo & "_" & sFileName
         Loop
         xPackageFiles.Add(sSourcePath, sName)
         Return sName

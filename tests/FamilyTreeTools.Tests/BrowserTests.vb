@@ -5,12 +5,14 @@ Public Class BrowserTests
     <Fact>
     Public Sub PersonListHtmlHoldsTheChosenPersonsAndGoesToTheBrowser()
         Dim f = BuildTree()
-        Drag(Field(Of ctrlPerson())(f, "objPerson")(0).lblName, 0, 0)
-        Answer(Sub() f.btnEvent.PerformClick(),
-               Sub(fm)
-                   EventTests.AddEvent("結婚", #5/5/2000#)(fm)
-                   CType(fm, EventEdit).OK_Button.PerformClick()
-               End Sub)
+        For Each ev In {(0, "結婚", #5/5/2000#), (1, "出産", #6/6/2001#)}
+            Drag(Field(Of ctrlPerson())(f, "objPerson")(ev.Item1).lblName, 0, 0)
+            Answer(Sub() f.btnEvent.PerformClick(),
+                   Sub(fm)
+                       EventTests.AddEvent(ev.Item2, ev.Item3)(fm)
+                       CType(fm, EventEdit).OK_Button.PerformClick()
+                   End Sub)
+        Next
         Dim opened = Browser()
         Answer(Sub() f.mnuPersonHTML.PerformClick(),
                Sub(fm)
@@ -29,12 +31,6 @@ Public Class BrowserTests
         Assert.DoesNotContain("次郎", html)
 
         'with no template to choose OK still makes the page; a template's two event rows start over for each person
-        Drag(Field(Of ctrlPerson())(f, "objPerson")(1).lblName, 0, 0)
-        Answer(Sub() f.btnEvent.PerformClick(),
-               Sub(fm)
-                   EventTests.AddEvent("出産", #6/6/2001#)(fm)
-                   CType(fm, EventEdit).OK_Button.PerformClick()
-               End Sub)
         Dim formats = TempDir()
         CONST_PERSONFORMAT_DIR = formats
         Try

@@ -20,13 +20,15 @@ Public Class PersonTests
         f.txtAddress.Text = "東京都千代田区"
         f.txtTelNumber.Text = "03-0000-0000"
         f.txtMemo.Text = "メモ"
-        Answer(Sub() f.btnBirthDayWareki.PerformClick(),
-               Sub(fm)
-                   Dim w = CType(fm, InputWareki)
-                   w.cmbWareki.Text = "昭和"
-                   w.txtDate.Text = "50年04月01日"
-                   w.OK_Button.PerformClick()
-               End Sub)
+        Dim wareki = Function(era As String, day As String) As Action(Of Form)
+                         Return Sub(fm)
+                                    Dim w = CType(fm, InputWareki)
+                                    w.cmbWareki.Text = era
+                                    w.txtDate.Text = day
+                                    w.OK_Button.PerformClick()
+                                End Sub
+                     End Function
+        Answer(Sub() f.btnBirthDayWareki.PerformClick(), wareki("昭和", "50年04月01日"))
         f.chkDeath.Checked = True
         f.txtDeathDay.Text = "2020/01/02"
         f.cmbDispSize.SelectedIndex = 1
@@ -36,13 +38,7 @@ Public Class PersonTests
         Assert.Equal(#4/1/1975#, p.BirthDay)
         Assert.True(p.Death, "death")
         'a month of the age counts once its day is reached (to the death day 2020/01/02)
-        Answer(Sub() f.btnBirthDayWareki.PerformClick(),
-               Sub(fm)
-                   Dim w = CType(fm, InputWareki)
-                   w.cmbWareki.Text = "平成"
-                   w.txtDate.Text = "12年01月03日"
-                   w.OK_Button.PerformClick()
-               End Sub)
+        Answer(Sub() f.btnBirthDayWareki.PerformClick(), wareki("平成", "12年01月03日"))
         Assert.Equal("19歳11ヶ月", f.txtAge.Text)
         Assert.Equal(1, p.DispSize)
         Assert.True(Field(Of ctrlPerson())(f, "objPerson")(4).Height < 120, "height " & Field(Of ctrlPerson())(f, "objPerson")(4).Height)

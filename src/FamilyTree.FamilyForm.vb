@@ -194,7 +194,7 @@ Partial Public Class FamilyTree
     Private Sub mnuVersion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuVersion.Click
 
         ' Version here is a form. ShowDialog(Me) keeps it modal to this window.
-        Dim FrmVersion As New Version("2.1.4")
+        Dim FrmVersion As New Version(CONST_VERSION)
 
         FrmVersion.ShowDialog(Me)
         FrmVersion.Dispose()

@@ -500,7 +500,7 @@ Partial Public Class FamilyTree
             .Person_DadMamPen.Line = 0
             .Person_LineKind = 0
             .Person_DefPicPath = CONST_DEFAULT_IMAGE
-            .Person_DefDispSize = 2
+            .Person_DefDispSize = CONST_DISP_SIZE2
         End With
 
         If Dir(CONST_SETTING_FILE) <> "" Then

@@ -435,7 +435,7 @@ Partial Public Class FamilyTree
 
         If wPerson Is Nothing = True Then
             cmbDispSize.Enabled = False
-            cmbDispSize.SelectedIndex = 0
+            cmbDispSize.SelectedIndex = CONST_DISP_SIZE0
         Else
             cmbDispSize.SelectedIndex = wPerson.DispSize
             cmbDispSize.Enabled = True
@@ -643,10 +643,10 @@ Partial Public Class FamilyTree
             ' Only 0 to 3 are stored, with 2 as the fallback. RedrawPersonForm uses DispSize
             ' directly as the combo index, so it must stay inside the list.
             Select Case cmbDispSize.SelectedIndex
-                Case 0, 1, 2, 3
+                Case CONST_DISP_SIZE0, CONST_DISP_SIZE1, CONST_DISP_SIZE2, CONST_DISP_SIZE3
                     .DispSize = cmbDispSize.SelectedIndex
                 Case Else
-                    .DispSize = 2
+                    .DispSize = CONST_DISP_SIZE2
             End Select
 
         End With

@@ -97,22 +97,23 @@ Partial Public Class FamilyTree
         Dim bVersionUpOK As Boolean = False
         Dim NowVersion As String = ""
 
-        ' Only the first element's version is checked. When several files differ from 2.1.4, the
-        ' last one checked (relation, then family, then person) names the backup folder.
+        ' Only the first element's version is checked. When several files differ from
+        ' CONST_VERSION, the last one checked (relation, then family, then person) names the backup
+        ' folder.
         If Not xPerson Is Nothing Then
-            If xPerson(0).Version <> "2.1.4" Then
+            If xPerson(0).Version <> CONST_VERSION Then
                 NowVersion = xPerson(0).Version
                 bVersionUpOK = True
             End If
         End If
         If Not xFamily Is Nothing Then
-            If xFamily(0).Version <> "2.1.4" Then
+            If xFamily(0).Version <> CONST_VERSION Then
                 NowVersion = xFamily(0).Version
                 bVersionUpOK = True
             End If
         End If
         If Not xRelation Is Nothing Then
-            If xRelation(0).Version <> "2.1.4" Then
+            If xRelation(0).Version <> CONST_VERSION Then
                 NowVersion = xRelation(0).Version
                 bVersionUpOK = True
             End If
@@ -176,7 +177,7 @@ Partial Public Class FamilyTree
             For Each nowPerson In xPerson
                 ' Stamping the current version means the next open will not back these files up
                 ' again.
-                nowPerson.Version = "2.1.4"
+                nowPerson.Version = CONST_VERSION
             Next
 
             Dim serializerPerson As _
@@ -194,7 +195,7 @@ Partial Public Class FamilyTree
         If Not xFamily Is Nothing Then
             Dim nowFamily As clsFamily
             For Each nowFamily In xFamily
-                nowFamily.Version = "2.1.4"
+                nowFamily.Version = CONST_VERSION
             Next
 
             Dim serializerFamily As _
@@ -211,7 +212,7 @@ Partial Public Class FamilyTree
         If Not xRelation Is Nothing Then
             Dim nowRelation As clsRelation
             For Each nowRelation In xRelation
-                nowRelation.Version = "2.1.4"
+                nowRelation.Version = CONST_VERSION
             Next
 
             Dim serializerRelation As _

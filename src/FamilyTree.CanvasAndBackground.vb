@@ -445,12 +445,12 @@ EndRoutine:
                 ' in twips rather than pixels.
                 Dim fTwipX As Single = 1440.0F / g.DpiX
                 Dim fTwipY As Single = 1440.0F / g.DpiY
-                Dim nLimitX As Long = CLng(CSng(picMain.Height * fTwipX))
-                Dim nLimitY As Long = CLng(CSng(picMain.Width * fTwipY))
+                Dim nLimitX As Long = CLng(picMain.Height * fTwipX)
+                Dim nLimitY As Long = CLng(picMain.Width * fTwipY)
                 Dim imgGrid As System.Drawing.Image = GridImage.Images.Item("Grid.gif")
                 ' The grid cell is 100 scaled by fDrawPer, e.g. 1.5 gives 150. fDrawPer must keep
                 ' this above zero, or the loops below never advance and never end.
-                Dim nGridSize As Integer = CInt(CSng(100.0F * fDrawPer))
+                Dim nGridSize As Integer = CInt(100.0F * fDrawPer)
                 Do
                     nPosY = 0
                     ' Do...Loop While draws at least one tile in each row and column before it

@@ -254,8 +254,8 @@ Partial Public Class FamilyTree
         For nCol = nCol To Asc("P")
             ' Header text must match exactly, including the half-width katakana used for the
             ' nickname header.
-            If xlsMaskSheet.Range(CStr(Chr(nCol)) & "1").Value = sColumnName Then
-                GetInportExcelColumnRange = CStr(Chr(nCol))
+            If xlsMaskSheet.Range(Chr(nCol) & "1").Value = sColumnName Then
+                GetInportExcelColumnRange = Chr(nCol)
                 Exit Function
             End If
         Next nCol

@@ -164,11 +164,11 @@ Partial Public Class FamilyTree
     '*************************************************
     Private Sub tabMain_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tabMain.MouseWheel
 
-        With CType(tabMain.TabPages(0), TabPage)
+        With tabMain.TabPages(0)
             ' AutoScrollPosition reads as negative offsets but is set with positive ones, so the
             ' signs are flipped. For example, scrolled to Y=-200 with a wheel notch up (Delta
             ' 120), the new position is 80. A notch down gives 320.
-            .AutoScrollPosition = New Point(-1 * CDbl(.AutoScrollPosition.X.ToString), -1 * CDbl(.AutoScrollPosition.Y.ToString) - e.Delta)
+            .AutoScrollPosition = New Point(-1 * .AutoScrollPosition.X, -1 * .AutoScrollPosition.Y - e.Delta)
         End With
 
     End Sub
@@ -369,7 +369,7 @@ Partial Public Class FamilyTree
         End If
         ' Scrolling to the origin moves child controls to their unscrolled positions before the
         ' image is measured and drawn.
-        CType(tabMain.TabPages(0), TabPage).AutoScrollPosition = New Point(0, 0)
+        tabMain.TabPages(0).AutoScrollPosition = New Point(0, 0)
         '家系図更新処理用ファイル作成
         Dim strPublicFile As String = CONST_UPDATE_DIR & "\" & "UpdateFamilyTree.png"
         Dim nWidth As Integer = GetPrintDocumentWidth(True, True, -1, 0) 'イメージの幅

@@ -8,8 +8,7 @@ Public Class clsEventInfo
     Private _Memo As String
 
     Public Function DeepCopy() As clsEventInfo
-        Dim Copy As clsEventInfo = Me.Clone
-        Return Copy
+        Return Me.Clone
     End Function
 
     Private Function Clone() As Object Implements ICloneable.Clone

@@ -43,8 +43,7 @@ Public Class clsPerson
     Public Tag As String
 
     Public Function DeepCopy() As clsPerson
-        Dim Copy As clsPerson = Me.Clone
-        Return Copy
+        Return Me.Clone
     End Function
 
     Private Function Clone() As Object Implements ICloneable.Clone

@@ -32,8 +32,7 @@ Public Class clsSetting
     Public CT_PersonFormat As String
 
     Public Function DeepCopy() As clsSetting
-        Dim Copy As clsSetting = Me.Clone
-        Return Copy
+        Return Me.Clone
     End Function
 
     ''' <summary>

@@ -467,7 +467,7 @@ Partial Public Class FamilyTree
         UpdateRelation(-1)
     End Sub
 
-    Private Sub chkVertical_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkRelationVertical.CheckedChanged
+    Private Sub chkRelationVertical_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkRelationVertical.CheckedChanged
         '非表示はただのフラグなので考慮する必要はない
 
         UpdateRelation(-1)

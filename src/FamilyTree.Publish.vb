@@ -44,7 +44,7 @@ Partial Public Class FamilyTree
     '*　引数　：
     '*　戻り値：なし
     '*************************************************
-    Private Sub mnuUuryouURL_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPaidURL.Click
+    Private Sub mnuPaidURL_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPaidURL.Click
         OpenWithShell(CONST_PAID_URL)        'HPの遷移
     End Sub
     '*************************************************
@@ -96,7 +96,7 @@ Partial Public Class FamilyTree
     '*　引数　：
     '*　戻り値：なし
     '*************************************************
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFamilyFont.Click
+    Private Sub btnFamilyFont_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFamilyFont.Click
         Dim fontDlg As New FontDialog
         Dim nIndex As Integer
         Dim f As Font
@@ -179,7 +179,7 @@ Partial Public Class FamilyTree
     End Sub
 
 
-    Private Sub mnuSelectFamilyPerson_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnuSelectFamilyPerson.Click
+    Private Sub cmnuSelectFamilyPerson_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnuSelectFamilyPerson.Click
         SelectFamilyPersons()
     End Sub
     '*************************************************

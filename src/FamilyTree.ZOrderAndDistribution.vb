@@ -236,12 +236,12 @@ Partial Public Class FamilyTree
     End Function
 
     '******************************************************************************
-    ' 処理名：mnuZOrderTop_Click
+    ' 処理名：cmnuZOrderTop_Click
     ' 処理説明：一番前面へ
     ' 引数説明：なし
     ' 戻り値　：なし
     '******************************************************************************
-    Private Sub mnuZOrderTop_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnuZOrderTop.Click
+    Private Sub cmnuZOrderTop_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnuZOrderTop.Click
         ' Tab 0 is persons, 1 families, 2 relations. Any other tab changes nothing but still
         ' restacks.
         Select Case tabEdit.SelectedIndex
@@ -265,12 +265,12 @@ Partial Public Class FamilyTree
     End Sub
 
     '******************************************************************************
-    ' 処理名：mnuZOrderBack_Click
+    ' 処理名：cmnuZOrderBack_Click
     ' 処理説明：一番後ろへ
     ' 引数説明：なし
     ' 戻り値　：なし
     '******************************************************************************
-    Private Sub mnuZOrderBack_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnuZOrderBack.Click
+    Private Sub cmnuZOrderBack_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnuZOrderBack.Click
         Select Case tabEdit.SelectedIndex
             Case 0
                 If xNowPerson Is Nothing Then Exit Sub
